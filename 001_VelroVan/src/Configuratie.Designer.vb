@@ -1,0 +1,67 @@
+Partial Class Configuratie
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents FocusTimer As System.Windows.Forms.Timer
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPaden As System.Windows.Forms.TabPage
+    Friend WithEvents btnBrowseDatabase As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtDBSource As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Line1 As System.Windows.Forms.Label
+    Friend WithEvents btnBrowseDataSend As System.Windows.Forms.Button
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtDataSend As System.Windows.Forms.TextBox
+    Friend WithEvents TabVerbinding As System.Windows.Forms.TabPage
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Line2 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxPPCport As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxFTPPort As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxIP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtDbTable As System.Windows.Forms.TextBox
+    Friend WithEvents btnHelp1 As System.Windows.Forms.Button
+    Friend WithEvents TabOpmaak As System.Windows.Forms.TabPage
+    Friend WithEvents btnHelp3 As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtDbInfo As System.Windows.Forms.TextBox
+    Friend WithEvents btnHelp2 As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtDbOpmaak As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Line3 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Line4 As System.Windows.Forms.Label
+    Friend WithEvents btnVerwijderen As System.Windows.Forms.Button
+    Friend WithEvents btnWijzigen As System.Windows.Forms.Button
+    Friend WithEvents btnToevoegen As System.Windows.Forms.Button
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents btnHelp4 As System.Windows.Forms.Button
+    Friend WithEvents txtBestandsnaam As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents btnBrowseReceived As System.Windows.Forms.Button
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtDataReceive As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnResultsAsbest As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtResultsAsbest As System.Windows.Forms.TextBox
+    Friend WithEvents btnResultsBST As System.Windows.Forms.Button
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtResultsBST As System.Windows.Forms.TextBox
+    Friend WithEvents btnResultsPocketLRS As System.Windows.Forms.Button
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtResultsPocketLRS As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btnDataAsbest As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class Hoofdmenu
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnExit1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnConfigWijzig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblKop As System.Windows.Forms.Label
+    Friend WithEvents ListBoxProgress As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBoxHistory As System.Windows.Forms.GroupBox
+    Friend WithEvents NewClientTimer As System.Windows.Forms.Timer
+    Friend WithEvents ctxMenuInspectieronden As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnInspVerwijderen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxMenuInspecteurs As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ctxMenuObjecten As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnObjectToonGegevens As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnInspecteursToonGegevens As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnLicentie As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPocketLRS As System.Windows.Forms.TabPage
+    Friend WithEvents btnSend As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxTarget As System.Windows.Forms.GroupBox
+    Friend WithEvents ListBoxLiften As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBoxInspectie As System.Windows.Forms.GroupBox
+    Friend WithEvents ListBoxInspectieronden As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBoxInspectors As System.Windows.Forms.GroupBox
+    Friend WithEvents TabBST As System.Windows.Forms.TabPage
+    Friend WithEvents btnSendBST As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxBST As System.Windows.Forms.GroupBox
+    Friend WithEvents ListBoxBSTBestanden As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBoxBSTInspectors As System.Windows.Forms.GroupBox
+    Friend WithEvents TabAsbest As System.Windows.Forms.TabPage
+    Friend WithEvents btnSendAsbest As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxAsbest As System.Windows.Forms.GroupBox
+    Friend WithEvents ListBoxAsbestBestanden As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBoxAsbestInspecteurs As System.Windows.Forms.GroupBox
+    Friend WithEvents tmrOpslaanHistory As System.Windows.Forms.Timer
+    Friend WithEvents ctxMenuHistoryVerzenden As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnHistoryVerzendenVerwijder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctxMenuHistoryResultaten As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnHistoryResultatenVerwijder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnVerzendenStatusWijzigen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnVerzendenStatus1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnVerzendenStatus2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnVerzendenStatus3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnResultatenStatusWijzigen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnVerzendenStatus4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnVerzendenStatus5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tmrInternetVerbinding As System.Windows.Forms.Timer
+    Friend WithEvents mnLogbestanden As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+End Class
