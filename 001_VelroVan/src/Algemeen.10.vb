@@ -367,7 +367,7 @@ Partial Module Algemeen
         Do Until Len(lsM) = 2
             lsM = "0" & lsM
         Loop
-        Dim lsD As String = Day(Date.Now).ToString
+        Dim lsD As String = DateAndTime.Day(Date.Now).ToString
         Do Until Len(lsD) = 2
             lsD = "0" & lsD
         Loop

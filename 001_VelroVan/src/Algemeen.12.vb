@@ -1,7 +1,7 @@
 Partial Module Algemeen
-    Public Declare Function SHGetFolderPath Lib "shell32.dll" Alias _
-                "SHGetFolderPath" (ByVal hwndOwner As IntPtr, ByVal nFolder As Integer, _
-                ByVal hToken As IntPtr, ByVal dwFlags As Integer, ByVal pszPath As System.Text.StringBuilder) As Integer
+    'Public Declare Function SHGetFolderPath Lib "shell32.dll" Alias _
+    '            "SHGetFolderPath" (ByVal hwndOwner As IntPtr, ByVal nFolder As Integer, _
+    '            ByVal hToken As IntPtr, ByVal dwFlags As Integer, ByVal pszPath As System.Text.StringBuilder) As Integer
 
     ''' <summary>
     ''' Runs the floating licence check, sets lbLicentieCheckOK and turns gsCopyProtectionUser into
@@ -324,3 +324,11 @@ LogicNPLicenceFouten:
         Append
     End Enum
 End Module
+Public Structure LiftIDAanvulling 'Lift ID aanvulling uit T_lift_id_aanvulling
+    Public ID As String
+    Public Term As String
+End Structure
+Public Structure NormBasis 'Norm uit T_Normen
+    Public ID As String
+    Public Term As String
+End Structure

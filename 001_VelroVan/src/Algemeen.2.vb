@@ -13,6 +13,12 @@ Imports System.Configuration.Install
 
 Partial Module Algemeen
 
+    ''' <summary>Desktop start: Main2 outside the service.</summary>
+    <STAThread()>
+    Public Sub Main()
+        Main2()
+    End Sub
+
     Public Sub Main2()
 
         Dim lDummy As String

@@ -268,7 +268,7 @@ Partial Module Algemeen
 
         ' A failure to release the licence must not stop the shutdown.
         On Error Resume Next
-        Dim lic As New LogicNPLicensing.CryptoLicensingClass
+        Dim lic As New CryptoLicensingClass
         lic.ReleaseLicense()
         On Error GoTo 0
 

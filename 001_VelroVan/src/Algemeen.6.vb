@@ -64,9 +64,9 @@ Partial Module Algemeen
                 Else
                     If lsDrive = -1 Then
                         ' Turns the drive letter into a 1-based number, e.g. "C" gives 3.
-                        Mid(lsProt, 17, 1) = Chr(Asc(Left(CurDir.ToUpper, 1)) - Asc("A") + 1)
+                        Mid(lsProt, 17, 1) = ChrW(Asc(Left(CurDir.ToUpper, 1)) - Asc("A") + 1)
                     Else
-                        Mid(lsProt, 17, 1) = Chr(Asc(Left(CurDir.ToUpper, 1)) - Asc("A") + 1)
+                        Mid(lsProt, 17, 1) = ChrW(Asc(Left(CurDir.ToUpper, 1)) - Asc("A") + 1)
                     End If
                 End If
                 Mid(lsProt, 19, 8) = "LRSSERV" & Chr(0)

@@ -38,7 +38,7 @@ Partial Module Algemeen
             ' after ProperPath. The default folders below are created next to the program folder,
             ' not inside it.
             If VB.Right(lsTempDir, 1) = "\" Then lsTempDir = VB.Mid(lsTempDir, 1, Len(lsTempDir) - 1)
-            lsTempDir = ProperPath((VB.Mid(lsTempDir, 1, InStrRev(lsTempDir, "\") - 1)))
+            lsTempDir = ProperPath((VB.Mid(lsTempDir, 1, InStrRev(lsTempDir, IO.Path.DirectorySeparatorChar) - 1)))
 
             ToLog("  > gsDirDataReceived=" & gsDirDataReceived)
             If gsDirDataReceived = "" Then

@@ -313,8 +313,8 @@ Partial Module Algemeen
     ''' as ANSI. It returns S_OK on success, S_FALSE when the folder does not exist and was not
     ''' asked to be created, and E_INVALIDARG for an unknown CSIDL.
     ''' </summary>
-    <System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="SHGetFolderPath")>
-    Public Function SHGetFolderPath(ByVal hwndOwner As IntPtr, ByVal nFolder As Integer, ByVal hToken As IntPtr, ByVal dwFlags As Integer, ByVal pszPath As System.Text.StringBuilder) As Integer
-    End Function
+    '<System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="SHGetFolderPath")>
+    'Public Function SHGetFolderPath(ByVal hwndOwner As IntPtr, ByVal nFolder As Integer, ByVal hToken As IntPtr, ByVal dwFlags As Integer, ByVal pszPath As System.Text.StringBuilder) As Integer
+    'End Function
 #End Region
 End Module

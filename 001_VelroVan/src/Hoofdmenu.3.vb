@@ -240,7 +240,7 @@ Partial Public Class Hoofdmenu
                 ' Als bestanden in map dan uitvoeren
                 If FileInfoList.Length > 0 Then
                     For Each TempFileInfo As FileInfo In FileInfoList 'Get File Property Of Dictionary
-                        objWijzigingenVerwerken.VerwerkWijzigingenbestand(TempFileInfo.FullName) ' Verwerk bestaande bestanden.
+                        objWijzigingenVerwerken.VerwerkGewijzigdeWijzigingen(TempFileInfo.FullName) ' Verwerk bestaande bestanden.
                     Next
                 End If
                 ToLog("    Vervolg 2")
@@ -505,7 +505,7 @@ Partial Public Class Hoofdmenu
 
 #Region " Functies en sub's "
 
-    Public Sub StatusText(ByVal text As String, ByVal lbAddTussenbestand As Boolean, ByVal lbAddDateTime As Boolean)
+    Public Sub StatusText(ByVal text As String, Optional ByVal lbAddTussenbestand As Boolean = True, Optional ByVal lbAddDateTime As Boolean = True)
 
         ' Calls from another thread are passed to the UI thread with Invoke, which waits until the
         ' line has been added.

@@ -324,7 +324,7 @@ Partial Public Class Hoofdmenu
 
 
     Private Sub mnExit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnExit1.Click
-        Call CloseProgram()
+        Call CloseProgram(0)
     End Sub
 
     Private Sub mnConfigWijzig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnConfigWijzig.Click

@@ -17,7 +17,7 @@ Imports ICSharpCode.SharpZipLib.Zip
 
 Imports System.Drawing.Printing
 
-Imports Interop.CryptoText
+'Imports Interop.CryptoText
 
 
 Partial Public Class Hoofdmenu

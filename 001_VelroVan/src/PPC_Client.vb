@@ -2654,7 +2654,7 @@ SkipExit:
     End Sub
 #End Region
 
-    Private Shared Function LigtBinnenMap(ByVal lsBasis As String, ByVal lsPad As String) As Boolean
+    Friend Shared Function LigtBinnenMap(ByVal lsBasis As String, ByVal lsPad As String) As Boolean
         Try
             Dim lsBasisVol As String = Path.GetFullPath(If(String.IsNullOrEmpty(lsBasis), ".", lsBasis))
             If Not lsBasisVol.EndsWith(Path.DirectorySeparatorChar.ToString) Then lsBasisVol &= Path.DirectorySeparatorChar

@@ -1,0 +1,12 @@
+#!/bin/bash
+# Makes the folders and the e-mail database that the sample configuration names, under
+# /tmp/ralvoria, with a copy of this configuration in /tmp/ralvoria/config.
+set -e
+here=$(cd "$(dirname "$0")" && pwd)
+root=/tmp/ralvoria
+mkdir -p $root/config $root/db $root/Tussen/{Voortgang,Status,Wijzigingen,Opdrachtbonnen}
+for d in Versturen Ontvangen Log Wijzig ResultatenPocketLRS DataPocketLRS ResultatenBST DataBST \
+         ResultatenAsbest ResultatenEindcontrole DataAsbest APEXResults; do mkdir -p $root/$d; done
+cp -n "$here"/*.ini "$here"/*.xsd $root/config/ 2>/dev/null || true
+[ -f $root/db/email.mdb ] || sqlite3 $root/db/email.mdb < "$here/email.sql"
+cp -n "$here/RALVORIAService.ini" "$here/../src/bin/Debug/net48/" 2>/dev/null || true

@@ -1,0 +1,203 @@
+Imports System.IO
+
+Partial Public Class Hoofdmenu
+    Inherits System.Windows.Forms.Form
+
+    Delegate Sub delStatusText(ByVal text As String, ByVal lbAddTussenbestand As Boolean, ByVal lbAddDateTime As Boolean)
+
+#Region "Verzonden en ontvangen"
+    ''' <summary>
+    ''' A handheld confirmed a delivered project ([Received]): the project's files leave the send
+    ''' folder of that inspector and type, with the package they went out in, and the history
+    ''' line is marked as sent.
+    ''' </summary>
+    Public Sub VerwerkVerzonden(ByVal lsInspecteur As String, ByVal lsFile As String, ByVal lsSoftwaretype As String, ByVal lsID As String, ByVal lsError As String, ByVal lsPackageName As String)
+        Dim lsMap As String = gsDirDataSend & lsInspecteur & "\" & lsSoftwaretype & "\"
+        If lsFile <> "" And PPC_Client.LigtBinnenMap(gsDirDataSend, lsMap) And Directory.Exists(lsMap) Then
+            Dim lsProject As String = Path.GetFileNameWithoutExtension(lsFile)
+            For Each lsBestand As String In Directory.GetFiles(lsMap)
+                Dim lsNaam As String = Path.GetFileName(lsBestand)
+                If lsNaam.StartsWith(lsProject & ".", StringComparison.OrdinalIgnoreCase) Or lsNaam.StartsWith(lsProject & "_", StringComparison.OrdinalIgnoreCase) Then
+                    File.Delete(lsBestand)
+                End If
+            Next
+            If Directory.Exists(lsMap & lsProject) Then Directory.Delete(lsMap & lsProject, True)
+            If lsPackageName <> "" Then File.Delete(lsMap & lsPackageName)
+        End If
+        VerwerkVerzondenStatusInspecteur(lsInspecteur, lsFile, lsSoftwaretype, lsID)
+    End Sub
+
+    ''' <summary>A result file of a handheld has been routed to lsFileTotaal.</summary>
+    Public Sub VerwerkOntvangen(ByVal lsInspecteur As String, ByVal lsFileTotaal As String, ByVal lsSoftwaretype As String)
+        VerwerkOntvangenStatusInspecteur(lsInspecteur, Path.GetFileName(lsFileTotaal), lsSoftwaretype, lsFileTotaal)
+    End Sub
+#End Region
+
+#Region "Historie"
+    ''' <summary>
+    ''' Gives the selected lines of the send list (liMode 0) or received list (liMode 1) of the
+    ''' chosen inspector tab the colour of status liStatus, and saves the history.
+    ''' </summary>
+    Public Sub VeranderStatus(ByVal liMode As Integer, ByVal liStatus As Integer)
+        Dim lsInspectorName As String = TabControl1.TabPages(TabControl1.SelectedIndex).Text
+        For liVolg As Integer = 1 To giNrInspectorInfo
+            If lsInspectorName = gsInspectorInfo(liVolg).Nickname Then
+                Dim lListview As ListView = DirectCast(TabControl1.TabPages(TabControl1.SelectedIndex).Controls(0).Controls("SplitContainer1").Controls(liMode).Controls(0).Controls(0), ListView)
+                If lListview.SelectedItems.Count < 1 Then Exit Sub
+                For Each lItem As ListViewItem In lListview.SelectedItems
+                    lItem.ForeColor = gcKleurenHistory(liStatus)
+                Next
+                lListview.SelectedItems.Clear()
+                SaveHistory(liVolg)
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes from every inspector's history the sent lines older than [History]
+    ''' OpschonenVerzonden days and the received lines older than OpschonenOntvangen days.
+    ''' </summary>
+    Private Sub mnOpschonenHistorie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnOpschonenHistorie.Click
+        Cursor.Current = Cursors.WaitCursor
+        For liVolg As Integer = 1 To giNrInspectorInfo
+            If gsInspectorInfo(liVolg).Nickname <> "" Then
+                Dim lSplit As Control = TabControl1.TabPages(gsInspectorInfo(liVolg).Tab).Controls(0).Controls("SplitContainer1")
+                Dim lbChanged As Boolean = HistorieOpschonen(DirectCast(lSplit.Controls(0).Controls(0).Controls(0), ListView), gdHistorieOpschonenVerzonden)
+                lbChanged = HistorieOpschonen(DirectCast(lSplit.Controls(1).Controls(0).Controls(0), ListView), gdHistorieOpschonenOntvangen) Or lbChanged
+                If lbChanged Then SaveHistory(liVolg)
+            End If
+        Next
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>Drops the lines whose "dd-MM-yyyy HH:mm:ss" stamp lies more than liDagen days back.</summary>
+    Private Function HistorieOpschonen(ByVal lListview As ListView, ByVal liDagen As Integer) As Boolean
+        Dim ldGrens As Date = Date.Today.AddDays(-liDagen)
+        Dim lbChanged As Boolean = False
+        For liX As Integer = lListview.Items.Count - 1 To 0 Step -1
+            Dim ldDatum As Date
+            If Date.TryParseExact(Mid(lListview.Items(liX).Text, 1, 19), "dd-MM-yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, ldDatum) AndAlso ldDatum < ldGrens Then
+                lListview.Items.RemoveAt(liX)
+                lbChanged = True
+            End If
+        Next
+        Return lbChanged
+    End Function
+
+    ''' <summary>
+    ''' A Pocket LRS result that is "received, not yet processed" (colour 4) becomes "received and
+    ''' processed" (colour 5) once the receiving program has taken its file out of ResultsPocketLRS.
+    ''' </summary>
+    Private Sub tmrCheckVerwerkenLRSManager_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrCheckVerwerkenLRSManager.Tick
+        For liVolg As Integer = 1 To giNrInspectorInfo
+            If gsInspectorInfo(liVolg).Nickname <> "" Then
+                Dim lListview As ListView = DirectCast(TabControl1.TabPages(gsInspectorInfo(liVolg).Tab).Controls(0).Controls("SplitContainer1").Controls(1).Controls(0).Controls(0), ListView)
+                Dim lbChanged As Boolean = False
+                For Each lItem As ListViewItem In lListview.Items
+                    Dim lsTekst As String = lItem.Text
+                    If lItem.ForeColor = gcKleurenHistory(4) And InStr(lsTekst, " (Pocket LRS): ") > 0 And InStrRev(lsTekst, "(") > 0 Then
+                        Dim lsFile As String = Mid(lsTekst, InStrRev(lsTekst, "(") + 1).TrimEnd(")"c)
+                        If Not File.Exists(gsDirResultsPocketLRS & lsFile) Then
+                            lItem.ForeColor = gcKleurenHistory(5)
+                            lbChanged = True
+                        End If
+                    End If
+                Next
+                If lbChanged Then SaveHistory(liVolg)
+            End If
+        Next
+    End Sub
+#End Region
+
+#Region "Internet"
+    ''' <summary>Reports in the progress list when the internet connection goes away or comes back.</summary>
+    Private Sub tmrInternetVerbinding_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrInternetVerbinding.Tick
+        If gsCheckIsConnenctionAvailable = "0" Then Exit Sub
+        Dim lsError As String = ""
+        If IsConnectionAvailable(lsError) Then
+            If gsMeldingInternetAfwezig <> "0" Then StatusText(TEKST(276), True, True)
+            gsMeldingInternetAfwezig = "0"
+        Else
+            If gsMeldingInternetAfwezig <> "1" Then StatusText(TEKST(275) & " " & lsError, True, True)
+            gsMeldingInternetAfwezig = "1"
+        End If
+    End Sub
+#End Region
+
+#Region "Inspecteurs kiezen"
+    ''' <summary>
+    ''' Rounds are picked one at a time while they are assigned to chosen objects (database or Credo
+    ''' mode without "only definitions"); otherwise several rounds can be picked at once.
+    ''' </summary>
+    Public Sub SetListboxInspectierondenMultiExtended()
+        If (gsModusDatabase = "1" Or gsModusCredo = "1") And Not chkAlleenDefinities.Checked Then
+            ListBoxInspectieronden.SelectionMode = SelectionMode.One
+        Else
+            ListBoxInspectieronden.SelectionMode = SelectionMode.MultiExtended
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A chosen inspector is painted DefBackColor on white. With [General] SelectieInspecteurs=1
+    ''' each click toggles the node, so several can be chosen; otherwise one node stays chosen.
+    ''' </summary>
+    Private Sub KiesInspecteur(ByVal loTree As TreeView, ByVal loNode As TreeNode, ByRef loSelected As TreeNode)
+        If loNode Is Nothing Then Exit Sub
+        If gsInspecteursLijstMultiSelect = "1" Then
+            If loNode.BackColor = DefBackColor Then
+                loNode.BackColor = loTree.BackColor
+                loNode.ForeColor = loTree.ForeColor
+            Else
+                loNode.BackColor = DefBackColor
+                loNode.ForeColor = Color.White
+            End If
+            giListViewInspecteursLastSelected = loNode.Index
+            ' Releases the selection, so a second click on the same node toggles it again.
+            tmrInspecteurLijstMultiExtended.Enabled = True
+        Else
+            loNode.BackColor = DefBackColor
+            loNode.ForeColor = Color.White
+        End If
+        loSelected = loNode
+    End Sub
+
+    ''' <summary>Takes the paint off the previously chosen node (single choice only).</summary>
+    Private Sub OntkiesInspecteur(ByVal loTree As TreeView, ByRef loSelected As TreeNode)
+        If gsInspecteursLijstMultiSelect = "1" Or loSelected Is Nothing Then Exit Sub
+        loSelected.BackColor = loTree.BackColor
+        If loSelected.ForeColor = Color.White Then loSelected.ForeColor = loTree.ForeColor
+    End Sub
+
+    Private Sub ListViewInspecteurs_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles ListViewInspecteurs.AfterSelect
+        KiesInspecteur(ListViewInspecteurs, e.Node, SelectedNodePocketLRS)
+    End Sub
+
+    Private Sub ListViewInspecteurs_BeforeSelect(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs) Handles ListViewInspecteurs.BeforeSelect
+        OntkiesInspecteur(ListViewInspecteurs, SelectedNodePocketLRS)
+    End Sub
+
+    Private Sub ListViewBSTVeldwerkers_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles ListViewBSTVeldwerkers.AfterSelect
+        KiesInspecteur(ListViewBSTVeldwerkers, e.Node, SelectedNodeBST)
+    End Sub
+
+    Private Sub ListViewBSTVeldwerkers_BeforeSelect(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs) Handles ListViewBSTVeldwerkers.BeforeSelect
+        OntkiesInspecteur(ListViewBSTVeldwerkers, SelectedNodeBST)
+    End Sub
+
+    Private Sub ListViewAsbestInspecteurs_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles ListViewAsbestInspecteurs.AfterSelect
+        KiesInspecteur(ListViewAsbestInspecteurs, e.Node, SelectedNodeAsbest)
+    End Sub
+
+    Private Sub ListViewAsbestInspecteurs_BeforeSelect(ByVal sender As Object, ByVal e As TreeViewCancelEventArgs) Handles ListViewAsbestInspecteurs.BeforeSelect
+        OntkiesInspecteur(ListViewAsbestInspecteurs, SelectedNodeAsbest)
+    End Sub
+
+    Private Sub tmrInspecteurLijstMultiExtended_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrInspecteurLijstMultiExtended.Tick
+        tmrInspecteurLijstMultiExtended.Enabled = False
+        ListViewInspecteurs.SelectedNode = Nothing
+        ListViewBSTVeldwerkers.SelectedNode = Nothing
+        ListViewAsbestInspecteurs.SelectedNode = Nothing
+    End Sub
+#End Region
+End Class
