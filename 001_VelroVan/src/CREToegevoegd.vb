@@ -17,7 +17,7 @@ Public Class CREToegevoegd
     Public Sub StartCREToegevoegd()
         Try
             With FileWatcher
-                .Path = gsDirCredoEquipmentData
+                .Path = IO.Path.GetFullPath(gsDirCredoEquipmentData)
                 .Filter = "*.CRE"
                 .IncludeSubdirectories = False
                 .NotifyFilter = IO.NotifyFilters.LastWrite

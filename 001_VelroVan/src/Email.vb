@@ -225,7 +225,7 @@ Module Email
                     ocmd.Connection = conn
                     ' CStr formats the date in the current culture, unlike the fixed "yyyy-MM-dd
                     ' HH:mm:ss" text used for SQL Server.
-                    ocmd.Parameters.AddWithValue("@DateSend", CStr(Date.Now))
+                    ocmd.Parameters.AddWithValue("@DateSend", Date.Now)
                     ocmd.Parameters.AddWithValue("@Aan", If(lsAanEmail, ""))
                     ocmd.Parameters.AddWithValue("@AanNaam", If(lsAanEmailNamen, ""))
                     ocmd.Parameters.AddWithValue("@Onderwerp", If(txtSubject, ""))

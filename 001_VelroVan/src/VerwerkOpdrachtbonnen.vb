@@ -3,7 +3,7 @@ Public Class VerwerkOpdrachtbonnen
 
     Public Sub StartVerwerkenOpdrachtbonnen()
         With FileWatcher
-            .Path = gsDirOpdrachtbonnenTussenbestand
+            .Path = IO.Path.GetFullPath(gsDirOpdrachtbonnenTussenbestand)
             .Filter = "*.OPD"
             .IncludeSubdirectories = False
             .NotifyFilter = System.IO.NotifyFilters.LastWrite

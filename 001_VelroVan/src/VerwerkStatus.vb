@@ -3,7 +3,7 @@ Public Class VerwerkStatus
 
     Public Sub StartVerwerkenStatus()
         With FileWatcher
-            .Path = gsDirStatusTussenbestand
+            .Path = IO.Path.GetFullPath(gsDirStatusTussenbestand)
             .Filter = "*.ST"
             .IncludeSubdirectories = False
             .NotifyFilter = System.IO.NotifyFilters.LastWrite

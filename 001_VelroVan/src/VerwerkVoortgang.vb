@@ -3,7 +3,7 @@ Public Class VerwerkVoortgang
 
     Public Sub StartVerwerkenVoortgang()
         With FileWatcher
-            .Path = gsDirVoortgangTussenbestand
+            .Path = IO.Path.GetFullPath(gsDirVoortgangTussenbestand)
             .Filter = "*.VG"
             .IncludeSubdirectories = False
             .NotifyFilter = System.IO.NotifyFilters.LastWrite

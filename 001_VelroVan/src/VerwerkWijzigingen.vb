@@ -9,7 +9,7 @@ Public Class VerwerkWijzigingen
     ''' </remarks>
     Public Sub StartVerwerkenWijzigingen()
         With Me.FileWatcher
-            .Path = gsDirWijzigingenTussenbestand
+            .Path = IO.Path.GetFullPath(gsDirWijzigingenTussenbestand)
             .Filter = "*.LWI2"
             .IncludeSubdirectories = False
             .NotifyFilter = IO.NotifyFilters.LastWrite
