@@ -146,7 +146,7 @@ Partial Module Algemeen
         Dim sDirProgram As String = AppDomain.CurrentDomain.BaseDirectory
         ' BaseDirectory ends with a backslash, so GetDirectoryName removes it. For example,
         ' "C:\App\bin\" becomes "C:\App\bin".
-        gsDirProgram = System.IO.Path.GetDirectoryName(sDirProgram)
+        gsDirProgram = System.IO.Path.GetDirectoryName(System.IO.Path.Combine(sDirProgram, "."))
 
         If gbStartFromService = True Then System.Diagnostics.EventLog.WriteEntry(Application.ProductName, "RALVORIA Server: Program=" & gsDirProgram, EventLogEntryType.Information)
 

@@ -81,7 +81,7 @@ Partial Module Algemeen
                 End If
             End If
 
-            Dim myRegex As Regex = New Regex("\\\w+\\$")
+            Dim myRegex As Regex = New Regex("[\\/]\w+\\$")
             Dim match As Match
             match = myRegex.Match(gsDirDataReceived)
             If match.Success Then

@@ -35,7 +35,7 @@ Class VelroVanService
 
         EventLog.WriteEntry(Application.ProductName, "RALVORIA Server: AppName=" & lsName, EventLogEntryType.Information)
 
-        gsDirProgram = System.IO.Path.GetDirectoryName(lsName)
+        gsDirProgram = System.IO.Path.GetDirectoryName(System.IO.Path.Combine(lsName, "."))
         EventLog.WriteEntry(Application.ProductName, "RALVORIA Server: gsDirProgram=" & gsDirProgram, EventLogEntryType.Information)
         IniFile1 = New iniFile(gsDirProgram & "\RALVORIAService.ini")
         EventLog.WriteEntry(Application.ProductName, "RALVORIA Server: IniFile1=" & IniFile1.FileName, EventLogEntryType.Information)
