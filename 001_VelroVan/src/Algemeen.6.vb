@@ -289,7 +289,7 @@ BBI:
             'log not initialised yet
             Try
                 Dim fs As FileStream = New FileStream(gsDirConfig & "VelroVan.log", FileMode.Append)
-                Dim sw As New StreamWriter(fs)
+                Dim sw As New StreamWriter(fs) With {.NewLine = vbCrLf}
                 sw.WriteLine(lsText)
                 sw.Close()
                 fs.Close()
@@ -304,7 +304,7 @@ BBI:
 
         Try
             Dim fs As FileStream = New FileStream(gsDumpfile, FileMode.Append, FileAccess.Write)
-            Dim sw As New StreamWriter(fs)
+            Dim sw As New StreamWriter(fs) With {.NewLine = vbCrLf}
             ' Each double line break in the text is written as a single one.
             sw.WriteLine("LOG: " & DateTime.Now.ToString & ": " & lsText.Replace(vbCrLf & vbCrLf, vbCrLf))
             sw.Close()

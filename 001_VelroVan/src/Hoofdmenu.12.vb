@@ -392,7 +392,7 @@ Partial Public Class Hoofdmenu
                 lError = 0
                 iTotalPogingen = iTotalPogingen + 1
                 Dim loFileStream As New FileStream(gsDirStatusTussenbestand & "RUNNING.RUN", FileMode.CreateNew, System.IO.FileAccess.Write)
-                Dim loStreamWriterLOG As New StreamWriter(loFileStream)
+                Dim loStreamWriterLOG As New StreamWriter(loFileStream) With {.NewLine = vbCrLf}
                 Dim sDate As String
                 sDate = Now.ToString
                 loStreamWriterLOG.WriteLine(sDate)

@@ -27,9 +27,14 @@ Partial Public Class Hoofdmenu
         VerwerkVerzondenStatusInspecteur(lsInspecteur, lsFile, lsSoftwaretype, lsID)
     End Sub
 
-    ''' <summary>A result file of a handheld has been routed to lsFileTotaal.</summary>
+    ''' <summary>
+    ''' A result file of a handheld has been routed to lsFileTotaal. The history knows the project
+    ''' by its name with the extension of its type (RONDE17.ISP for the result RONDE17.LDR).
+    ''' </summary>
     Public Sub VerwerkOntvangen(ByVal lsInspecteur As String, ByVal lsFileTotaal As String, ByVal lsSoftwaretype As String)
-        VerwerkOntvangenStatusInspecteur(lsInspecteur, Path.GetFileName(lsFileTotaal), lsSoftwaretype, lsFileTotaal)
+        Dim lsFile As String = Path.GetFileName(lsFileTotaal)
+        If GetFileType(lsSoftwaretype) <> "" Then lsFile = Path.ChangeExtension(lsFile, GetFileType(lsSoftwaretype))
+        VerwerkOntvangenStatusInspecteur(lsInspecteur, lsFile, lsSoftwaretype, lsFileTotaal)
     End Sub
 #End Region
 
@@ -87,7 +92,7 @@ Partial Public Class Hoofdmenu
 
     ''' <summary>
     ''' A Pocket LRS result that is "received, not yet processed" (colour 4) becomes "received and
-    ''' processed" (colour 5) once the receiving program has taken its file out of ResultsPocketLRS.
+    ''' processed" (colour 5) once the receiving program has taken its .LDR out of ResultsPocketLRS.
     ''' </summary>
     Private Sub tmrCheckVerwerkenLRSManager_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrCheckVerwerkenLRSManager.Tick
         For liVolg As Integer = 1 To giNrInspectorInfo
@@ -98,7 +103,7 @@ Partial Public Class Hoofdmenu
                     Dim lsTekst As String = lItem.Text
                     If lItem.ForeColor = gcKleurenHistory(4) And InStr(lsTekst, " (Pocket LRS): ") > 0 And InStrRev(lsTekst, "(") > 0 Then
                         Dim lsFile As String = Mid(lsTekst, InStrRev(lsTekst, "(") + 1).TrimEnd(")"c)
-                        If Not File.Exists(gsDirResultsPocketLRS & lsFile) Then
+                        If Not File.Exists(gsDirResultsPocketLRS & Path.ChangeExtension(lsFile, "LDR")) Then
                             lItem.ForeColor = gcKleurenHistory(5)
                             lbChanged = True
                         End If
@@ -140,11 +145,12 @@ Partial Public Class Hoofdmenu
 
     ''' <summary>
     ''' A chosen inspector is painted DefBackColor on white. With [General] SelectieInspecteurs=1
-    ''' each click toggles the node, so several can be chosen; otherwise one node stays chosen.
+    ''' each click in the Pocket LRS list toggles the node, so several can be chosen; otherwise one
+    ''' node stays chosen.
     ''' </summary>
     Private Sub KiesInspecteur(ByVal loTree As TreeView, ByVal loNode As TreeNode, ByRef loSelected As TreeNode)
         If loNode Is Nothing Then Exit Sub
-        If gsInspecteursLijstMultiSelect = "1" Then
+        If gsInspecteursLijstMultiSelect = "1" And loTree Is ListViewInspecteurs Then
             If loNode.BackColor = DefBackColor Then
                 loNode.BackColor = loTree.BackColor
                 loNode.ForeColor = loTree.ForeColor
@@ -164,7 +170,7 @@ Partial Public Class Hoofdmenu
 
     ''' <summary>Takes the paint off the previously chosen node (single choice only).</summary>
     Private Sub OntkiesInspecteur(ByVal loTree As TreeView, ByRef loSelected As TreeNode)
-        If gsInspecteursLijstMultiSelect = "1" Or loSelected Is Nothing Then Exit Sub
+        If (gsInspecteursLijstMultiSelect = "1" And loTree Is ListViewInspecteurs) Or loSelected Is Nothing Then Exit Sub
         loSelected.BackColor = loTree.BackColor
         If loSelected.ForeColor = Color.White Then loSelected.ForeColor = loTree.ForeColor
     End Sub
@@ -196,8 +202,6 @@ Partial Public Class Hoofdmenu
     Private Sub tmrInspecteurLijstMultiExtended_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrInspecteurLijstMultiExtended.Tick
         tmrInspecteurLijstMultiExtended.Enabled = False
         ListViewInspecteurs.SelectedNode = Nothing
-        ListViewBSTVeldwerkers.SelectedNode = Nothing
-        ListViewAsbestInspecteurs.SelectedNode = Nothing
     End Sub
 #End Region
 End Class

@@ -549,7 +549,7 @@ Partial Public Class Hoofdmenu
                 ' concatenated as is, so it must end with a separator. The .VG extension is what
                 ' the start-up scan of the same folder filters on.
                 Dim x As System.IO.FileStream = New FileStream(gsDirVoortgangTussenbestand & Format(DateTime.Now, "yyyyMMddHHmmss") & "_" & giTelVoortgangTussenbestand.ToString & ".VG", FileMode.CreateNew, FileAccess.Write)
-                Dim sw As StreamWriter = New StreamWriter(x)
+                Dim sw As StreamWriter = New StreamWriter(x) With {.NewLine = vbCrLf}
 
                 sw.WriteLine(lsHulp)
                 sw.Close()
@@ -561,7 +561,7 @@ Partial Public Class Hoofdmenu
             If gsDumpfile <> "" Then
                 Try
                     Dim x As New System.IO.FileStream(gsDumpfile, FileMode.Append, FileAccess.Write)
-                    Dim s As New StreamWriter(x)
+                    Dim s As New StreamWriter(x) With {.NewLine = vbCrLf}
                     s.WriteLine(lsHulp)
                     s.Close()
                     x.Close()

@@ -26,7 +26,7 @@ Partial Public Class Hoofdmenu
 				' several status files are written in the same second. gsDirStatusTussenbestand is
 				' prefixed as is, so it must end with a path separator.
 				Dim out As System.IO.FileStream = New System.IO.FileStream(gsDirStatusTussenbestand & Format(DateTime.Now, "yyyyMMddHHmmss") & "_" & giTelStatusTussenbestand.ToString & ".ST", System.IO.FileMode.CreateNew, System.IO.FileAccess.Write)
-				Dim outstream As System.IO.StreamWriter = New System.IO.StreamWriter(out)
+				Dim outstream As System.IO.StreamWriter = New System.IO.StreamWriter(out) With {.NewLine = vbCrLf}
 				' Fields are joined with "|" without escaping, so no argument may contain "|". The
 				' line ends with a trailing "|".
 				Dim sMsg As String = "SEND|" & lsInspecteur & "|" & lsFile & "|" & lsSoftwaretype & "|" & lsBijzModus & "|"
@@ -134,7 +134,7 @@ Partial Public Class Hoofdmenu
 				giTelStatusTussenbestand = giTelStatusTussenbestand + 1
 
 				Dim out As System.IO.FileStream = New System.IO.FileStream(gsDirStatusTussenbestand & Format(DateTime.Now, "yyyyMMddHHmmss") & "_" & giTelStatusTussenbestand.ToString & ".ST", System.IO.FileMode.CreateNew, System.IO.FileAccess.Write)
-				Dim outstream As System.IO.StreamWriter = New System.IO.StreamWriter(out)
+				Dim outstream As System.IO.StreamWriter = New System.IO.StreamWriter(out) With {.NewLine = vbCrLf}
 				' Unlike the SEND line, the fifth field holds the full path lsFileTotaal.
 				Dim sMsg As String = "RECEIVE|" & lsInspecteur & "|" & lsFile & "|" & lsSoftwaretype & "|" & lsFileTotaal & "|"
 				outstream.WriteLine(sMsg)

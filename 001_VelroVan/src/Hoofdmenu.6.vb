@@ -252,7 +252,7 @@ Exitsend:
         End If
 
         Dim lTextStream As System.IO.FileStream = New FileStream(lsHistFileName, FileMode.CreateNew, FileAccess.Write)
-        Dim lStreamWriter As System.IO.StreamWriter = New System.IO.StreamWriter(lTextStream)
+        Dim lStreamWriter As System.IO.StreamWriter = New System.IO.StreamWriter(lTextStream) With {.NewLine = vbCrLf}
         If lListView1.Items.Count > 0 Then
             For liXX = 1 To lListView1.Items.Count
                 lsTekst = lListView1.Items(liXX - 1).Text

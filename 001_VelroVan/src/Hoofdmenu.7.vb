@@ -37,8 +37,8 @@ Partial Public Class Hoofdmenu
             lsFileAsbest = Trim(ListBoxAsbextBestandenShadow.Items(ListBoxAsbestBestanden.SelectedIndices(lfCnt - 1)).ToString)
             ' This splits the path after the last backslash and keeps the backslash on the folder,
             ' e.g. "C:\a\b.as2" gives "C:\a\" and "b.as2".
-            lsFilePathAsbest = lsFileAsbest.Substring(0, lsFileAsbest.LastIndexOf("\") + 1)
-            lsFileAsbest = lsFileAsbest.Substring(lsFileAsbest.LastIndexOf("\") + 1)
+            lsFilePathAsbest = lsFileAsbest.Substring(0, lsFileAsbest.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
+            lsFileAsbest = lsFileAsbest.Substring(lsFileAsbest.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             ' From here on, any error continues at the next statement, so one failing copy does
             ' not stop the other files or selections.
             On Error GoTo ERROR_ARABAS

@@ -138,6 +138,15 @@ Public Class PPC_Client
 
 #Region "UpdateVoortgang"
     Public Sub UpdateVoortgang(ByVal objStruct As VoortGangStruct)
+        ' The transfer progress window shows what the structure holds.
+        With frmTcpVoortgang
+            .Text = objStruct.Header
+            .lblTekst.Text = objStruct.text
+            .ProgressBarDownload.Visible = objStruct.ProgressBarVisible
+            .ProgressBarDownload.Maximum = objStruct.ProgressBarMax
+            .ProgressBarDownload.Value = objStruct.ProgressBarValue
+            .Visible = objStruct.Visible
+        End With
     End Sub
 #End Region
 
@@ -400,7 +409,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[ReceivedEXE]") Then
                         ToLog("Verwerk [ReceivedEXE]")
                         Dim lsMessage As String = i.Substring(13)
-                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, Environment.NewLine) - 1)
+                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, vbCrLf) - 1)
 
                         Dim lsRest() As String = Split(lsMessage, "|", , CompareMethod.Binary)
                         ReDim Preserve lsRest(4)
@@ -430,7 +439,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[ReceivedUPD]") Then
                         ToLog("Verwerk [ReceivedUPD]")
                         Dim lsMessage As String = i.Substring(13)
-                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, Environment.NewLine) - 1)
+                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, vbCrLf) - 1)
                         Dim lsRest() As String = Split(lsMessage, "|", , CompareMethod.Binary)
                         ReDim Preserve lsRest(4)
                         Dim lsType As String = lsRest(1).ToString
@@ -454,7 +463,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[ReceivedLauncher]") Then
                         ToLog("Verwerk [ReceivedLauncher]")
                         Dim lsMessage As String = i.Substring(18)
-                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, Environment.NewLine) - 1)
+                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, vbCrLf) - 1)
                         Dim lsRest() As String = Split(lsMessage, "|", , CompareMethod.Binary)
                         ReDim Preserve lsRest(4)
                         Dim lsType As String = lsRest(1).ToString
@@ -473,7 +482,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[ReceivedCONFIG]") Then
                         ToLog("Verwerk [ReceivedCONFIG]")
                         Dim lsMessage As String = i.Substring(16)
-                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, Environment.NewLine) - 1)
+                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, vbCrLf) - 1)
                         Dim lsRest() As String = Split(lsMessage, "|", , CompareMethod.Binary)
                         ReDim Preserve lsRest(4)
                         Dim lsType As String = lsRest(1).ToString
@@ -492,7 +501,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[ReceivedPROGRAM]") Then
                         ToLog("Verwerk [ReceivedPROGRAM]")
                         Dim lsMessage As String = i.Substring(17)
-                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, Environment.NewLine) - 1)
+                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, vbCrLf) - 1)
                         Dim lsRest() As String = Split(lsMessage, "|", , CompareMethod.Binary)
                         ReDim Preserve lsRest(4)
                         Dim lsType As String = lsRest(1).ToString
@@ -536,7 +545,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[ReceivedDATABASE]") Then
                         ToLog("Verwerk [ReceivedDATABASE]")
                         Dim lsMessage As String = i.Substring(18)
-                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, Environment.NewLine) - 1)
+                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, vbCrLf) - 1)
                         Dim lsRest() As String = Split(lsMessage, "|", , CompareMethod.Binary)
                         ReDim Preserve lsRest(4)
                         Dim lsType As String = lsRest(1).ToString
@@ -553,12 +562,12 @@ Public Class PPC_Client
                         ToLog("Verwerk [Received] " & i)
 
 
-                        If InStr(i.Substring(10), Environment.NewLine) = 0 Then
+                        If InStr(i.Substring(10), vbCrLf) = 0 Then
                             gsRestandmessageReceived = i.ToString
                         Else
                             Dim lsInspecteur As String = i.Substring(10)
                             ToLog("     > msg=" & lsInspecteur)
-                            lsInspecteur = lsInspecteur.Substring(0, InStr(lsInspecteur, Environment.NewLine) - 1)
+                            lsInspecteur = lsInspecteur.Substring(0, InStr(lsInspecteur, vbCrLf) - 1)
                             ToLog("     > lsInspecteur=" & lsInspecteur)
                             Dim lsRest() As String = Split(lsInspecteur, "|", , CompareMethod.Binary)
                             ReDim Preserve lsRest(5)
@@ -618,7 +627,7 @@ Public Class PPC_Client
 #Region "[Deleted]"
                     ElseIf i.StartsWith("[Deleted]") Then
                         Dim lsMessage As String = i.Substring(9)
-                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, Environment.NewLine) - 1)
+                        lsMessage = lsMessage.Substring(0, InStr(lsMessage, vbCrLf) - 1)
                         Dim lsRest() As String = Split(lsMessage, "|", , CompareMethod.Binary)
                         lsMessage = lsRest(0).ToString
                         Dim lsFile As String = lsRest(1).ToString
@@ -633,7 +642,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[EndReceive]") Then
                         ToLog("Verwerk [EndReceived]")
                         Dim msg As String = i.Substring(12)
-                        msg = msg.Substring(0, InStr(msg, Environment.NewLine) - 1)
+                        msg = msg.Substring(0, InStr(msg, vbCrLf) - 1)
                         ToLog("msg=" & msg)
                         Dim lbFound As Boolean = False
                         Dim lbError As Boolean = False
@@ -652,8 +661,8 @@ Public Class PPC_Client
                         FileTosend = FileTosend.Substring(InStr(FileTosend, "|", CompareMethod.Binary))
                         Dim lsFileSize As String = FileTosend.Substring(0, InStr(FileTosend, "|", CompareMethod.Binary) - 1)
                         Dim lsUsername As String = FileTosend.Substring(InStr(FileTosend, "|", CompareMethod.Binary))
-                        lsFileSize = lsFileSize.Replace(Environment.NewLine, "")
-                        lsUsername = lsUsername.Replace(Environment.NewLine, "")
+                        lsFileSize = lsFileSize.Replace(vbCrLf, "")
+                        lsUsername = lsUsername.Replace(vbCrLf, "")
 
                         Dim lsFileNameFullName As String = ""
                         If lsFileName = "barcode.txt" Then
@@ -685,7 +694,7 @@ Public Class PPC_Client
                     ElseIf i.StartsWith("[SendFilesType]") Then
                         Dim gsFiles() As String
                         Dim message2 As String = i.Substring(15)
-                        message2 = Replace(message2, Environment.NewLine, "", 1, -1, CompareMethod.Binary)
+                        message2 = Replace(message2, vbCrLf, "", 1, -1, CompareMethod.Binary)
                         Dim lsVoorwerp As String = Mid(message2, InStr(message2, "|", CompareMethod.Binary) + 1)
                         message2 = Mid(message2, 1, InStr(message2, "|", CompareMethod.Binary) - 1)
                         Dim lsDirectory As String = gsDirDataSend & message2 & "\" & [Type] & "\"
@@ -953,7 +962,7 @@ Public Class PPC_Client
                                 Dim myFileZip As New FileInfo(lsFullNameZIP)
                                 CType(myClientPPCFtp.Value, PPC_Client).Done(False)
 
-                                CType(myClientPPCFtp.Value, PPC_Client).SendMessage("[PushFile]" & myFileZip.Name & "|" & myFileZip.Length & Environment.NewLine)
+                                CType(myClientPPCFtp.Value, PPC_Client).SendMessage("[PushFile]" & myFileZip.Name & "|" & myFileZip.Length & vbCrLf)
                                 CType(myClientPPCFtp.Value, PPC_Client).FtpSend(lsFullNameZIP, CType(myClientPPCFtp.Value, PPC_Client).FTPPoort)
                                 If gbVerbindingsfout Then
                                     ReleasePort(IP)
@@ -987,7 +996,7 @@ Public Class PPC_Client
                                 Dim myFileZip As New FileInfo(lsFullNameZIP)
                                 CType(myClientPPCFtp.Value, PPC_Client).Done(False)
 
-                                CType(myClientPPCFtp.Value, PPC_Client).SendMessage("[PushFile]" & myFileZip.Name & "|" & myFileZip.Length & Environment.NewLine)
+                                CType(myClientPPCFtp.Value, PPC_Client).SendMessage("[PushFile]" & myFileZip.Name & "|" & myFileZip.Length & vbCrLf)
                                 CType(myClientPPCFtp.Value, PPC_Client).FtpSend(lsFullNameZIP, CType(myClientPPCFtp.Value, PPC_Client).FTPPoort)
                                 If gbVerbindingsfout Then
                                     ReleasePort(IP)
@@ -1517,7 +1526,7 @@ errExit:
                     If File.Exists(FullName) Then File.Delete(FullName)
                 Else
                     Dim lsProjectNaam As String = Replace(Path.GetFileName(FullName), ".zip", "")
-                    Dim lsOntvangen() As String = Directory.GetFiles(ProperPath(gsDirDataReceived & NickName))
+                    Dim lsOntvangen() As String = Array.ConvertAll(Directory.GetFiles(ProperPath(gsDirDataReceived & NickName)), Function(f) f.Replace("\/", "\"))
                     For Each lsBestand As String In lsOntvangen
                         ToLog("FtpReceive: " & lsBestand)
                         If lsBestand.ToUpper.EndsWith(".ZIP") Then
@@ -1700,7 +1709,7 @@ errExit:
                                     If gsDirStatusTussenbestand <> "" Then
                                         File.Delete(gsDirWijzigingenTussenbestand & Path.GetFileName(programnaam) & "2")
                                         Dim fsStatus As New FileStream(gsDirWijzigingenTussenbestand & Path.GetFileName(programnaam) & "2", FileMode.CreateNew, FileAccess.Write)
-                                        Dim swStatus As New StreamWriter(fsStatus)
+                                        Dim swStatus As New StreamWriter(fsStatus) With {.NewLine = vbCrLf}
                                         swStatus.WriteLine(NickName)
                                         swStatus.Close()
                                         fsStatus.Close()
@@ -2579,7 +2588,7 @@ errExit:
                 If giTelStatusTussenbestand > 100 Then giTelStatusTussenbestand = 0
                 giTelStatusTussenbestand = giTelStatusTussenbestand + 1
                 Dim fs As FileStream = New FileStream(gsDirStatusTussenbestand & Format(DateTime.Now, "yyyyMMddHHmmss") & "_" & giTelStatusTussenbestand.ToString & ".ST", FileMode.CreateNew, FileAccess.Write)
-                Dim sr As StreamWriter = New StreamWriter(fs)
+                Dim sr As StreamWriter = New StreamWriter(fs) With {.NewLine = vbCrLf}
                 Dim lsWrite As String = "VERSION|" & NickName & "|" & lsVersie & "|"
                 sr.WriteLine(lsWrite)
                 sr.Close()

@@ -163,7 +163,7 @@ Class VelroVanService
         giTelVoortgangTussenbestand = giTelVoortgangTussenbestand + 1
 
         Dim stream As FileStream = New FileStream(gsDirVoortgangTussenbestand & Format(DateTime.Now, "yyyyMMddHHmmss") & "_" & giTelVoortgangTussenbestand.ToString() & ".VG", FileMode.CreateNew, FileAccess.Write)
-        Dim writer As StreamWriter = New StreamWriter(stream)
+        Dim writer As StreamWriter = New StreamWriter(stream) With {.NewLine = vbCrLf}
 
         writer.WriteLine(Format(DateTime.Now.Date, "dd/MM/yyyy") & " " & Format(DateTime.Now, "HH:mm:ss") & " > " & TEKST(1899))
 
@@ -202,7 +202,7 @@ Class VelroVanService
 
             liTelError = liTelError + 1
             Dim stream As FileStream = New FileStream(gsDirStatusTussenbestand & "RUNNING.RUN", FileMode.CreateNew, FileAccess.Write)
-            Dim writer As StreamWriter = New StreamWriter(stream)
+            Dim writer As StreamWriter = New StreamWriter(stream) With {.NewLine = vbCrLf}
 
             Dim lsText As String = Now.ToString
             writer.WriteLine(lsText)
