@@ -35,6 +35,7 @@ Friend Module Omgeving
         gsModusPOCKETLRS = "1" : gsModusBSTCEPLUS = "1" : gsModusASBEST = "1" : gsModusAPEX = "1" : gsModusDatabase = "0"
         ReadIni("START")
         Assert.True(ControleerMappen("START"))
+        gsDumpfile = gsDirLogFiles & Format(Now, "yyyyMMddHHmmss") & ".LOG"
         Algemeen.LoadInspecteurs()
     End Sub
 
@@ -79,11 +80,41 @@ Friend Module Omgeving
         loTimers.ForEach(Sub(t) t.Stop())
     End Sub
 
+    ''' <summary>Clicks a control as a user would; PerformClick ignores a button on a form not shown.</summary>
+    Public Sub Klik(ByVal loControl As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(loControl, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Answers a message box (Mono shows it as a form of its own) with loAntwoord.</summary>
     Public Function Beantwoord(ByVal loForm As Form, ByVal loAntwoord As DialogResult) As Boolean
         If loForm.GetType.Name <> "MessageBoxForm" Then Return False
         loForm.DialogResult = loAntwoord
         Return True
+    End Function
+    ''' <summary>Runs the stand-in handheld against the listener while the window's timers run.</summary>
+    Public Function Handheld(ByVal liPoort As Integer, ParamArray lsArgs() As String) As (Code As Integer, Uitvoer As String)
+        Dim loProces As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Voorbeeld, "..", "..", "stubs", "Handheld", "bin", "Debug", "net48", "Handheld.exe") & """ -server 127.0.0.1:" & liPoort & " " & String.Join(" ", lsArgs)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim loUitvoer As New Text.StringBuilder
+        AddHandler loProces.OutputDataReceived, Sub(s, e)
+                                                    SyncLock loUitvoer
+                                                        loUitvoer.AppendLine(e.Data)
+                                                    End SyncLock
+                                                End Sub
+        loProces.BeginOutputReadLine()
+        Dim ldTot As Date = Now.AddSeconds(60)
+        Do Until loProces.HasExited Or Now > ldTot
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        loProces.WaitForExit()
+        Return (loProces.ExitCode, loUitvoer.ToString)
+    End Function
+
+    Public Function VrijePoort() As Integer
+        Dim loListener As New TcpListener(Net.IPAddress.Loopback, 0)
+        loListener.Start()
+        VrijePoort = DirectCast(loListener.LocalEndpoint, Net.IPEndPoint).Port
+        loListener.Stop()
     End Function
 End Module
 

@@ -1,5 +1,3 @@
-Imports System.Net.Sockets
-
 Public Class ServiceTests
     <Fact>
     Public Sub MonoServiceStartsTheServiceAndARestartTokenEndsIt()
@@ -23,9 +21,12 @@ Public Class ServiceTests
             Loop
             Assert.True(File.Exists(lsRunning), "OnStart did not start the heartbeat")
             Assert.Contains("gsDirConfig=" & gsDirConfig, File.ReadAllText(lsRunning))
-            Using loClient As New TcpClient("127.0.0.1", liPoort)
-                Assert.True(loClient.Connected)
-            End Using
+            ' A handheld fetches its round through the service, which leaves the status for the window.
+            Directory.CreateDirectory(Path.Combine(Root, "Versturen", "JAN", "POCKETLRS"))
+            File.WriteAllText(Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE18.ISP"), "1|R-18|")
+            Assert.Equal(0, Handheld(liPoort, "JAN", "POCKETLRS", "fetch", Path.Combine(Root, "jan")).Code)
+            Assert.False(File.Exists(Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE18.ISP")))
+            Assert.Contains("SEND|JAN|RONDE18.ISP|POCKETLRS||" & vbCrLf, Directory.GetFiles(Path.Combine(Root, "Tussen", "Status"), "*.ST").Select(Function(f) File.ReadAllText(f)))
 
             ' The restart timer made the Semaphore folder; a token there ends the service with 1.
             File.WriteAllText(Path.Combine(Root, "Semaphore", "RESTART"), "")
@@ -36,11 +37,4 @@ Public Class ServiceTests
             If Not loService.HasExited Then loService.Kill()
         End Try
     End Sub
-
-    Private Function VrijePoort() As Integer
-        Dim loListener As New TcpListener(Net.IPAddress.Loopback, 0)
-        loListener.Start()
-        VrijePoort = DirectCast(loListener.LocalEndpoint, Net.IPEndPoint).Port
-        loListener.Stop()
-    End Function
 End Class

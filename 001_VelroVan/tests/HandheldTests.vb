@@ -1,0 +1,65 @@
+Imports System.Net.Sockets
+
+''' <summary>The handheld jobs through the program's listener, with the stand-in handheld as the device.</summary>
+Public Class HandheldTests
+    Public Sub New()
+        Omgeving.Start()
+        gsPPCPort = VrijePoort()
+        gsPoorten(0).Number = VrijePoort()
+        gsPoorten(1).Number = VrijePoort()
+        Dim loHandle As IntPtr = frmHoofdmenu.Handle
+        frmHoofdmenu.LoadInspecteurs()
+        frmHoofdmenu.LoadInspecties()
+        frmHoofdmenu.NewClientTimer.Enabled = True
+        objPPC.StartPPC()
+    End Sub
+
+    <Fact>
+    Public Sub AKnownInspectorIsAcceptedAndAnUnknownOneRefused()
+        Dim loJan = Handheld(gsPPCPort, "JAN", "POCKETLRS", "ping")
+        Assert.Contains("[Pinged]", loJan.Uitvoer)
+        Dim loKees = Handheld(gsPPCPort, "KEES", "POCKETLRS", "fetch", Path.Combine(Root, "kees"))
+        Assert.Equal(1, loKees.Code)
+        Assert.Contains("< [NOTACCEPTED]", loKees.Uitvoer)
+        Dim loPiet = Handheld(gsPPCPort, "PIET", "BSTCEPLUS", "fetch", Path.Combine(Root, "piet"))
+        Assert.Equal(0, loPiet.Code)
+        Assert.Contains("< [ACCEPTED]" & gsPoorten(0).Number & "|", loPiet.Uitvoer)
+        Assert.Contains("< [NODATA]", loPiet.Uitvoer)
+    End Sub
+
+    <Fact>
+    Public Sub AnAssignedRoundIsFetchedConfirmedAndItsResultRouted()
+        Dim lsRonde As String = Path.Combine(gsDirDataPocketLRS, "RONDE17.ISP")
+        File.WriteAllText(lsRonde, "1|R-17|Ronde 17|" & vbCrLf)
+        Assert.Equal("0", DeEncryptFile(lsRonde, "ENCRYPT"))
+        frmHoofdmenu.LoadInspecties()
+        frmHoofdmenu.ListViewInspecteurs.SelectedNode = frmHoofdmenu.ListViewInspecteurs.Nodes(0)
+        frmHoofdmenu.ListBoxInspectieronden.SelectedIndex = 0
+        Klik(frmHoofdmenu.btnSend)
+        Dim lsVerzend As String = Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE17.ISP")
+        Assert.True(File.Exists(lsVerzend))
+        Assert.Equal(gcKleurenHistory(1), Verzonden("JAN").Items(0).ForeColor)
+
+        Dim loFetch = Handheld(gsPPCPort, "JAN", "POCKETLRS", "fetch", Path.Combine(Root, "jan"))
+        Assert.Equal(0, loFetch.Code)
+        Assert.Contains("1|R-17|Ronde 17|", loFetch.Uitvoer)
+        Assert.False(File.Exists(lsVerzend))
+        Assert.Equal(gcKleurenHistory(2), Verzonden("JAN").Items(0).ForeColor)
+
+        Dim lsLdr As String = Path.Combine(Root, "jan", "RONDE17.LDR")
+        File.WriteAllText(lsLdr, "resultaat" & vbCrLf)
+        Assert.Equal(0, Handheld(gsPPCPort, "JAN", "POCKETLRS", "push", lsLdr).Code)
+        Assert.True(File.Exists(Path.Combine(gsDirResultsPocketLRS, "RONDE17.LDR")))
+        ' The result's UTV is written from Inspectors.ini.
+        Assert.Equal({"JAN", "Jan Jansen"}, File.ReadAllLines(Path.Combine(gsDirResultsPocketLRS, "RONDE17.UTV")).Take(2))
+        Assert.Equal(gcKleurenHistory(3), Verzonden("JAN").Items(0).ForeColor)
+        Dim loOntvangen As ListView = DirectCast(Verzonden("JAN").Parent.Parent.Parent.Controls(1).Controls(0).Controls(0), ListView)
+        Assert.EndsWith("(Pocket LRS): RONDE17 (RONDE17.ISP)", loOntvangen.Items(0).Text)
+        Assert.Equal(gcKleurenHistory(4), loOntvangen.Items(0).ForeColor)
+    End Sub
+
+    Private Function Verzonden(ByVal lsNick As String) As ListView
+        Dim liTab As Integer = gsInspectorInfo(If(lsNick = "JAN", 1, 2)).Tab
+        Return DirectCast(frmHoofdmenu.TabControl1.TabPages(liTab).Controls(0).Controls("SplitContainer1").Controls(0).Controls(0).Controls(0), ListView)
+    End Function
+End Class
