@@ -10,3 +10,7 @@ for d in Versturen Ontvangen Log Wijzig ResultatenPocketLRS DataPocketLRS Result
 cp -n "$here"/*.ini "$here"/*.xsd $root/config/ 2>/dev/null || true
 [ -f $root/db/email.mdb ] || sqlite3 $root/db/email.mdb < "$here/email.sql"
 cp -n "$here/RALVORIAService.ini" "$here/../src/bin/Debug/net48/" 2>/dev/null || true
+# The central log: MariaDB on this machine, under the server name the program connects to.
+grep -q " logserver.example" /etc/hosts || echo "127.0.0.1 logserver.example" >> /etc/hosts
+mysqladmin ping >/dev/null 2>&1 || service mariadb start >/dev/null
+mysql < "$here/log_db.sql"
