@@ -204,4 +204,57 @@ Partial Public Class Hoofdmenu
         ListViewInspecteurs.SelectedNode = Nothing
     End Sub
 #End Region
+#Region "Menu's"
+    Private Sub mnLogbestanden_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnLogbestanden.Click
+        frmLogbestanden.ShowDialog()
+    End Sub
+
+    ''' <summary>The field-software update settings are part of the settings dialog (Paths).</summary>
+    Private Sub mnConfigUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnConfigUpdates.Click
+        mnConfigWijzig_Click(sender, e)
+    End Sub
+
+    Private Sub tmrCheckAPEXMailToSentService_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrCheckAPEXMailToSentService.Tick
+        VelroVanService.VerstuurAPEXMails()
+    End Sub
+
+    ''' <summary>The history menus only act on selected lines.</summary>
+    Private Sub ctxMenuHistory_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ctxMenuHistoryVerzenden.Opening, ctxMenuHistoryResultaten.Opening
+        Dim lListview As ListView = TryCast(DirectCast(sender, ContextMenuStrip).SourceControl, ListView)
+        e.Cancel = lListview Is Nothing OrElse lListview.SelectedItems.Count = 0
+    End Sub
+
+    ''' <summary>The tab menu belongs to the inspector tabs only.</summary>
+    Private Sub ctxTabblad_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ctxTabblad.Opening
+        e.Cancel = Not gsInspectorInfo.Skip(1).Take(giNrInspectorInfo).Any(Function(i) i.Nickname = TabControl1.SelectedTab.Text)
+    End Sub
+
+    Private Sub mnTabbladInspecteursToonGegevens_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnTabbladInspecteursToonGegevens.Click
+        ToonInspecteur(TabControl1.SelectedTab.Text)
+    End Sub
+
+    ''' <summary>Details of the inspector where the menu was opened in one of the three trees, or of the chosen one.</summary>
+    Private Sub mnInspecteursToonGegevens_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnInspecteursToonGegevens.Click
+        Dim loTree As TreeView = TryCast(ctxMenuInspecteurs.SourceControl, TreeView)
+        If loTree Is Nothing Then Exit Sub
+        Dim loNode As TreeNode = loTree.GetNodeAt(loTree.PointToClient(ctxMenuInspecteurs.Bounds.Location))
+        If loNode Is Nothing Then loNode = loTree.SelectedNode
+        If loNode IsNot Nothing Then ToonInspecteur(loNode.Text)
+    End Sub
+
+    Private Sub ToonInspecteur(ByVal lsNickname As String)
+        For liVolg As Integer = 1 To giNrInspectorInfo
+            With gsInspectorInfo(liVolg)
+                If .Nickname = lsNickname Then
+                    MessageBox.Show(TEKST(282) & " " & .Name & vbCrLf & TEKST(283) & " " & .Nickname & vbCrLf & TEKST(284) & " " & .Description & vbCrLf &
+                                    TEKST(285) & " " & .Adress & vbCrLf & TEKST(286) & " " & .Zip & vbCrLf & TEKST(287) & " " & .Place & vbCrLf &
+                                    TEKST(288) & " " & .Email & vbCrLf & TEKST(289) & " " & .Tel & vbCrLf & TEKST(290) & " " & .Fax & vbCrLf & vbCrLf &
+                                    TabControl1.TabPages(.Tab).Controls(0).Controls("GroupBoxGegevens").Controls("labelInformation").Text,
+                                    TEKST(3), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
+            End With
+        Next
+    End Sub
+#End Region
 End Class

@@ -65,7 +65,7 @@ Partial Public Class Hoofdmenu
                 If File.Exists(lsFileToDelete & ".isd") Then File.Delete(lsFileToDelete & ".isd")
                 If File.Exists(lsFileToDelete & ".ish") Then File.Delete(lsFileToDelete & ".ish")
                 If File.Exists(lsFileToDelete & ".str") Then File.Delete(lsFileToDelete & ".str")
-                If File.Exists(lsFileToDelete & ".isp") Then File.Delete(lsFileToDelete & ".isp")
+                If File.Exists(lsFileToDelete & ".ISP") Then File.Delete(lsFileToDelete & ".ISP")
 
                 ' The second line of the .HOT file names another file in the same directory; that
                 ' file is deleted before the .HOT file, so the .HOT file has to be read first.

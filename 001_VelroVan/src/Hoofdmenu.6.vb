@@ -599,7 +599,7 @@ Exitsend:
                 lListview.Items.Clear()
                 For liX = liNr To 0 Step -1
                     If lHistoryTemp(liX).Tekst <> "" Then
-                        lListview.Items.Add(lHistoryTemp(liX).Tekst)
+                        lListview.Items.Insert(0, lHistoryTemp(liX).Tekst)
                         lListview.Items(0).ForeColor = lHistoryTemp(liX).Color
                     End If
                 Next liX

@@ -462,6 +462,15 @@ L0:
         'Kijken of svc actief is
         If IsNothing(gsServiceModusActiveAPEX) OrElse gsServiceModusActiveAPEX <> "1" Then Exit Sub
 
+        VerstuurAPEXMails()
+
+        oTimerCheckAPEXMailToSentService = New System.Threading.Timer(tDelegateCheckAPEXMailToSentService, Me, (60000 * 3), (60000 * 3))
+        Application.DoEvents()
+
+    End Sub
+
+    ''' <summary>Mails each inspector whose APEX_O_*.MAIL marker lies in an APEXProjects folder, and removes the marker.</summary>
+    Public Shared Sub VerstuurAPEXMails()
         'Kijken of emails actief zijn
         If IsNothing(gsEmailAlgActief) OrElse gsEmailAlgActief <> "1" OrElse
             IsNothing(gsEmailSMTP) OrElse gsEmailSMTP = "" OrElse
@@ -491,12 +500,12 @@ L0:
                 Try
                     lsMailInspecteurDir = dra.FullName
                     lsMailInspecteurDir = lsMailInspecteurDir.Substring(gsDirDataSend.Length)
-                    lsMailInspecteurDir = lsMailInspecteurDir.Substring(0, lsMailInspecteurDir.IndexOf("\"))
+                    lsMailInspecteurDir = lsMailInspecteurDir.Substring(0, lsMailInspecteurDir.IndexOf(IO.Path.DirectorySeparatorChar))
 
                     If lsMailInspecteurDir <> "" Then
                         'Dit is het rapport id
                         lsMailReportID = dra.FullName
-                        lsMailReportID = lsMailReportID.Substring(lsMailReportID.LastIndexOf("\") + 1)
+                        lsMailReportID = lsMailReportID.Substring(lsMailReportID.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                         'APEX_O_                  3158200167892200302.MAIL
                         'APEX_O_Report.xml.Enc.Zip.MAIL
                         lsMailReportID = lsMailReportID.Substring("APEX_O_".Length)
@@ -507,7 +516,7 @@ L0:
                         lsMailInspectorManier = dra.FullName
                         lsMailInspectorManier = lsMailInspectorManier.Substring(gsDirDataSend.Length)
                         lsMailInspectorManier = lsMailInspectorManier.Substring(lsMailInspecteurDir.Length + 1)
-                        lsMailInspectorManier = lsMailInspectorManier.Substring(0, lsMailInspectorManier.IndexOf("\"))
+                        lsMailInspectorManier = lsMailInspectorManier.Substring(0, lsMailInspectorManier.IndexOf(IO.Path.DirectorySeparatorChar))
                         If lsMailInspectorManier.ToUpper <> "APEXProjects_A".ToUpper And lsMailInspectorManier.ToUpper <> "APEXProjects_B".ToUpper Then
                             lsMailInspectorManier = ""
                             lsMailInspecteurDir = ""
@@ -596,9 +605,6 @@ L0:
             Next
 
         End If
-
-        oTimerCheckAPEXMailToSentService = New System.Threading.Timer(tDelegateCheckAPEXMailToSentService, Me, (60000 * 3), (60000 * 3))
-        Application.DoEvents()
 
     End Sub
 

@@ -38,13 +38,13 @@ Public Class HandheldTests
         Klik(frmHoofdmenu.btnSend)
         Dim lsVerzend As String = Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE17.ISP")
         Assert.True(File.Exists(lsVerzend))
-        Assert.Equal(gcKleurenHistory(1), Verzonden("JAN").Items(0).ForeColor)
+        Assert.Equal(gcKleurenHistory(1), Geschiedenis(1, 0).Items(0).ForeColor)
 
         Dim loFetch = Handheld(gsPPCPort, "JAN", "POCKETLRS", "fetch", Path.Combine(Root, "jan"))
         Assert.Equal(0, loFetch.Code)
         Assert.Contains("1|R-17|Ronde 17|", loFetch.Uitvoer)
         Assert.False(File.Exists(lsVerzend))
-        Assert.Equal(gcKleurenHistory(2), Verzonden("JAN").Items(0).ForeColor)
+        Assert.Equal(gcKleurenHistory(2), Geschiedenis(1, 0).Items(0).ForeColor)
 
         Dim lsLdr As String = Path.Combine(Root, "jan", "RONDE17.LDR")
         File.WriteAllText(lsLdr, "resultaat" & vbCrLf)
@@ -52,14 +52,9 @@ Public Class HandheldTests
         Assert.True(File.Exists(Path.Combine(gsDirResultsPocketLRS, "RONDE17.LDR")))
         ' The result's UTV is written from Inspectors.ini.
         Assert.Equal({"JAN", "Jan Jansen"}, File.ReadAllLines(Path.Combine(gsDirResultsPocketLRS, "RONDE17.UTV")).Take(2))
-        Assert.Equal(gcKleurenHistory(3), Verzonden("JAN").Items(0).ForeColor)
-        Dim loOntvangen As ListView = DirectCast(Verzonden("JAN").Parent.Parent.Parent.Controls(1).Controls(0).Controls(0), ListView)
+        Assert.Equal(gcKleurenHistory(3), Geschiedenis(1, 0).Items(0).ForeColor)
+        Dim loOntvangen As ListView = Geschiedenis(1, 1)
         Assert.EndsWith("(Pocket LRS): RONDE17 (RONDE17.ISP)", loOntvangen.Items(0).Text)
         Assert.Equal(gcKleurenHistory(4), loOntvangen.Items(0).ForeColor)
     End Sub
-
-    Private Function Verzonden(ByVal lsNick As String) As ListView
-        Dim liTab As Integer = gsInspectorInfo(If(lsNick = "JAN", 1, 2)).Tab
-        Return DirectCast(frmHoofdmenu.TabControl1.TabPages(liTab).Controls(0).Controls("SplitContainer1").Controls(0).Controls(0).Controls(0), ListView)
-    End Function
 End Class

@@ -39,6 +39,17 @@ Friend Module Omgeving
         Algemeen.LoadInspecteurs()
     End Sub
 
+    ''' <summary>Shows the main window as the start does (its Load runs once), with this configuration's inspectors.</summary>
+    Public Sub Venster()
+        If frmHoofdmenu.Visible Then
+            frmHoofdmenu.LoadInspecteurs()
+            frmHoofdmenu.LoadInspecties()
+        Else
+            frmHoofdmenu.Show()
+        End If
+        Application.DoEvents()
+    End Sub
+
     Public Sub MaakDatabase(ByVal lsFile As String, ByVal lsSchema As String)
         Using loConnection As New SqliteConnection("Data Source=" & lsFile)
             loConnection.Open()
@@ -80,14 +91,23 @@ Friend Module Omgeving
         loTimers.ForEach(Sub(t) t.Stop())
     End Sub
 
+    ''' <summary>Inspector liVolg's send list (liMode 0) or received list (liMode 1) in the main window.</summary>
+    Public Function Geschiedenis(ByVal liVolg As Integer, ByVal liMode As Integer) As ListView
+        Return DirectCast(frmHoofdmenu.TabControl1.TabPages(gsInspectorInfo(liVolg).Tab).Controls(0).Controls("SplitContainer1").Controls(liMode).Controls(0).Controls(0), ListView)
+    End Function
+
     ''' <summary>Clicks a control as a user would; PerformClick ignores a button on a form not shown.</summary>
     Public Sub Klik(ByVal loControl As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(loControl, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The text of the last message box answered by Beantwoord.</summary>
+    Public Melding As String
+
     ''' <summary>Answers a message box (Mono shows it as a form of its own) with loAntwoord.</summary>
     Public Function Beantwoord(ByVal loForm As Form, ByVal loAntwoord As DialogResult) As Boolean
         If loForm.GetType.Name <> "MessageBoxForm" Then Return False
+        Melding = CStr(loForm.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(loForm))
         loForm.DialogResult = loAntwoord
         Return True
     End Function
