@@ -39,7 +39,7 @@ Partial Public Class Configuratie
         End With
     End Sub
 
-    Private Sub TextBoxFTPPort_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxFTPPort.KeyPress
+    Private Sub TextBoxFTPPort_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxFTPPort.KeyPress, txtEmailAlgSMTPPort.KeyPress, txtMaxMb.KeyPress
         ' Only digit characters and backspace (code 8) get through. Char.IsNumber also accepts
         ' other Unicode numeric characters, not just 0-9.
         If Not Char.IsNumber(e.KeyChar) Then
@@ -87,12 +87,12 @@ Partial Public Class Configuratie
         End If
     End Sub
 
-    Private Sub txtDBFileSource_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDBSource.KeyPress
+    Private Sub txtDBFileSource_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDBSource.KeyPress, txtExportDatabaseLRSMan.KeyPress
         ' Every typed character is swallowed, so this path changes only through the browse dialog.
         e.Handled = True
     End Sub
 
-    Private Sub txtInspectieMap_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDataSend.KeyPress
+    Private Sub txtInspectieMap_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDataSend.KeyPress, txtEmailAlgMap.KeyPress
         ' Typed characters are swallowed, so the send folder is set only through the folder
         ' dialog.
         e.Handled = True
@@ -305,7 +305,7 @@ Partial Public Class Configuratie
         btnInspecteurChange_Click(sender, e)
     End Sub
 
-    Private Sub lstInspecteurs_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstInspecteurs.SelectedIndexChanged
+    Private Sub lstInspecteurs_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstInspecteurs.SelectedIndexChanged, lstFTPFlex.SelectedIndexChanged
 
     End Sub
 

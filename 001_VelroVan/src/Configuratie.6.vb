@@ -323,7 +323,7 @@ Partial Public Class Configuratie
 
     End Sub
 
-    Private Sub cmbKoppelInspInspecties_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbKoppelInspInspecties.SelectedIndexChanged
+    Private Sub cmbKoppelInspInspecties_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbKoppelInspInspecties.SelectedIndexChanged, cmbHistTechniek.SelectedIndexChanged
 
     End Sub
 
@@ -331,7 +331,7 @@ Partial Public Class Configuratie
 
     End Sub
 
-    Private Sub Label51_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label51.Click
+    Private Sub Label51_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label51.Click, lblEmailWijzig2.Click, lblEmailWijzig3.Click, lblEmailWijzig4.Click, lblExportDatabaseLRSMan.Click, lblResultsAsbestEindcontrole.Click
 
     End Sub
 
@@ -679,7 +679,7 @@ Partial Public Class Configuratie
 
     End Sub
 
-    Private Sub chkTonenVoortgang1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTonenVoortgang1.CheckedChanged
+    Private Sub chkTonenVoortgang1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTonenVoortgang1.CheckedChanged, chkObjectenOverrule.CheckedChanged, optUpdateGeenControleService.CheckedChanged
 
     End Sub
 
@@ -761,7 +761,7 @@ Partial Public Class Configuratie
 
     End Sub
 
-    Private Sub txtConfigLRS_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtConfigLRS.TextChanged
+    Private Sub txtConfigLRS_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtConfigLRS.TextChanged, txtDBSource.TextChanged, txtDbTable.TextChanged, txtPathCredo.TextChanged, txtMaxMb.TextChanged
 
     End Sub
 
