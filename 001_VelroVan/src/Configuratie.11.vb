@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 
 Partial Public Class Configuratie
     Inherits System.Windows.Forms.Form
@@ -278,6 +278,10 @@ Partial Public Class Configuratie
             Next
             loInspecteurs.INIDelete("Inspector" & (giNrInspectorInfo + 1), "NickName")
             If lbInspecNicknameChange Then
+                ' The main window builds one tab per inspector; the old ones go before it builds them anew.
+                For Each loTab As TabPage In frmHoofdmenu.TabControl1.TabPages.Cast(Of TabPage).Where(Function(t) t.Controls.Count > 0 AndAlso TypeOf t.Controls(0) Is InspectorWindowsControlLibrary.InspectorWindowsControlLibrary).ToList()
+                    frmHoofdmenu.TabControl1.TabPages.Remove(loTab)
+                Next
                 Algemeen.LoadInspecteurs()
                 frmHoofdmenu.LoadInspecteurs()
             End If

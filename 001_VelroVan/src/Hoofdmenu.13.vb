@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 
 Partial Public Class Hoofdmenu
     Inherits System.Windows.Forms.Form
@@ -96,7 +96,8 @@ Partial Public Class Hoofdmenu
     ''' </summary>
     Private Sub tmrCheckVerwerkenLRSManager_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrCheckVerwerkenLRSManager.Tick
         For liVolg As Integer = 1 To giNrInspectorInfo
-            If gsInspectorInfo(liVolg).Nickname <> "" Then
+            ' An inspector added in the open settings dialog has no tab yet.
+            If gsInspectorInfo(liVolg).Nickname <> "" AndAlso TabControl1.TabPages(gsInspectorInfo(liVolg).Tab).Name = gsInspectorInfo(liVolg).Nickname Then
                 Dim lListview As ListView = DirectCast(TabControl1.TabPages(gsInspectorInfo(liVolg).Tab).Controls(0).Controls("SplitContainer1").Controls(1).Controls(0).Controls(0), ListView)
                 Dim lbChanged As Boolean = False
                 For Each lItem As ListViewItem In lListview.Items

@@ -37,6 +37,8 @@ Public Class ConfiguratieTests
                          Klik(f.btnOK)
                      End Sub)
         Assert.False(frmConfig.Visible)
+        ' The main window shows each inspector's tab once, the new one too.
+        Assert.Equal({"JAN", "PIET", "KEES"}, frmHoofdmenu.TabControl1.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).Where(Function(n) Not n.StartsWith("Tab")))
 
         ReadIni("")
         Algemeen.LoadInspecteurs()
