@@ -4,7 +4,8 @@
 ' Mono.Data.Sqlite. The Data Source of the connection string is the database file (an SQLite file
 ' made from the schema that ships with the program; \ in its path is read as /); a missing file is
 ' an error, as with Access. Statements are sent as Jet takes them: ? and @name markers are bound by
-' position, SELECT [DISTINCT] TOP n becomes LIMIT n, DELETE * FROM becomes DELETE FROM, and every
+' position, SELECT [DISTINCT] TOP n becomes LIMIT n, DELETE * FROM becomes DELETE FROM, date
+' literals and names are written as SQLite takes them, and every
 ' statement (INSERT, UPDATE and DELETE too) runs through OleDbDataAdapter.Fill.
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -70,10 +71,15 @@ Namespace Global.System.Data.OleDb
         ''' <summary>The statement in SQLite's words, its markers numbered @p0, @p1, ... in order.</summary>
         Friend Function SqliteText() As String
             Dim liNr As Integer = 0
-            ' String literals are matched first and kept; only markers outside them are numbered.
-            Dim lsSql As String = Regex.Replace(CommandText, "'(?:[^']|'')*'|\?|@\w+",
+            ' String literals are matched first and kept; only markers outside them are numbered. A
+            ' Jet date literal #yyyy-mm-dd# becomes text, [table.column] two names, and a column
+            ' after its table is quoted, as SQLite reserves some names Jet allows there (order).
+            Dim lsSql As String = Regex.Replace(CommandText, "'(?:[^']|'')*'|\?|@\w+|#(\d{4}-\d{2}-\d{2})#|\[(\w+)\.(\w+)\]|(?<=[A-Za-z_\]])\.([A-Za-z_]\w*)",
                 Function(m As Match) As String
                     If m.Value.StartsWith("'") Then Return m.Value
+                    If m.Groups(1).Success Then Return "'" & m.Groups(1).Value & "'"
+                    If m.Groups(2).Success Then Return "[" & m.Groups(2).Value & "].[" & m.Groups(3).Value & "]"
+                    If m.Groups(4).Success Then Return ".""" & m.Groups(4).Value & """"
                     liNr += 1
                     Return "@p" & (liNr - 1)
                 End Function)
@@ -91,19 +97,33 @@ Namespace Global.System.Data.OleDb
 
         Public Property SelectCommand As OleDbCommand
 
-        ''' <summary>Runs the command; the rows it returns, if any, become a table of the DataSet.</summary>
+        ''' <summary>
+        ''' Runs the command; the rows it returns, if any, become a table of the DataSet. A closed
+        ''' connection is opened for the command and closed again, as ADO.NET adapters do. A column
+        ''' that SQLite names "name:1" within a join is named "name", as Jet names it.
+        ''' </summary>
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            If SelectCommand.Connection Is Nothing OrElse SelectCommand.Connection.Sqlite Is Nothing Then
-                Throw New InvalidOperationException("Fill requires an open and available Connection.")
-            End If
-            Using loCommand As New SqliteCommand(SelectCommand.SqliteText(), SelectCommand.Connection.Sqlite)
-                For liNr As Integer = 0 To SelectCommand.Parameters.Count - 1
-                    loCommand.Parameters.AddWithValue("@p" & liNr, SelectCommand.Parameters(liNr).Value)
-                Next
-                Using loAdapter As New SqliteDataAdapter(loCommand)
-                    Return loAdapter.Fill(dataSet)
+            If SelectCommand.Connection Is Nothing Then Throw New InvalidOperationException("Fill: SelectCommand.Connection property has not been initialized.")
+            Dim lbOpen As Boolean = SelectCommand.Connection.Sqlite Is Nothing
+            If lbOpen Then SelectCommand.Connection.Open()
+            Try
+                Using loCommand As New SqliteCommand(SelectCommand.SqliteText(), SelectCommand.Connection.Sqlite)
+                    For liNr As Integer = 0 To SelectCommand.Parameters.Count - 1
+                        loCommand.Parameters.AddWithValue("@p" & liNr, SelectCommand.Parameters(liNr).Value)
+                    Next
+                    Using loAdapter As New SqliteDataAdapter(loCommand)
+                        Fill = loAdapter.Fill(dataSet)
+                    End Using
                 End Using
-            End Using
+            Finally
+                If lbOpen Then SelectCommand.Connection.Close()
+            End Try
+            For Each loTable As DataTable In dataSet.Tables
+                For Each loColumn As DataColumn In loTable.Columns
+                    Dim lsNaam As String = Regex.Replace(loColumn.ColumnName, ":\d+$", "")
+                    If Not loTable.Columns.Contains(lsNaam) Then loColumn.ColumnName = lsNaam
+                Next
+            Next
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose

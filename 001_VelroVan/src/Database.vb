@@ -28,7 +28,7 @@ Module Database
         Else
             ' The server copy goes in the working database's folder. "C:\Data\Liften.mdb" gives
             ' "C:\Data\RALVORIA Server.mdb".
-            gsDBSource = Mid(gsDBSourceWerk.Trim, 1, InStrRev(gsDBSourceWerk.Trim, "\")) & "RALVORIA Server.mdb"
+            gsDBSource = Mid(gsDBSourceWerk.Trim, 1, InStrRev(gsDBSourceWerk.Trim, IO.Path.DirectorySeparatorChar)) & "RALVORIA Server.mdb"
         End If
         ToLog("dbSetConnection gsDBSource=" & gsDBSource)
         ' Before the working database overwrites the server copy, the current server copy is saved

@@ -142,6 +142,7 @@ GetNewID:
                 oDA.Fill(oDS)
             Catch
                 ' If the read fails, the entered number is returned unchecked.
+                oConnection.Close()
                 Return sRetOrderID
             End Try
             If oDS.Tables(0).Rows.Count > 0 Then

@@ -258,4 +258,90 @@ Partial Public Class Hoofdmenu
         Next
     End Sub
 #End Region
+#Region "Planning NORRATEC"
+    Private msLaatstePlanning As String = ""
+
+    ''' <summary>
+    ''' The lift planning runs once at [NORRATECPlanning] Tijd_Verwerken, or at the next tick when
+    ''' the flag in T_VelroVan_Flag asked for it (gbVoerTmrPlanningUit): the planning query over
+    ''' today and the next Dagen_Vooruit days lists the planned inspections, each gets the round
+    ''' whose coding ([NORRATECPlanningKoppelInsp_n]) fits its row and is assigned to its inspector
+    ''' as ToewijzenPocketLRS does in TUVPLAN mode. What could not be assigned is mailed to
+    ''' Email_Fouten.
+    ''' </summary>
+    Private Sub tmrPlanningNORRATEC_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrPlanningNORRATEC.Tick
+        ' The tick comes every 55 seconds, so one clock minute can see two.
+        If Not gbVoerTmrPlanningUit And (Format(Now, "HH:mm") <> gsNorratecPlanningTijd.Trim Or msLaatstePlanning = Format(Now, "yyyyMMddHHmm")) Then Exit Sub
+        gbVoerTmrPlanningUit = False
+        msLaatstePlanning = Format(Now, "yyyyMMddHHmm")
+        tmrPlanningNORRATEC.Enabled = False
+
+        Dim lsBegin As String = Format(Date.Today, "yyyy-MM-dd")
+        Dim lsEind As String = Format(Date.Today.AddDays(Val(gsNorratecPlanningDagenVooruit)), "yyyy-MM-dd")
+        StatusText(TEKST(1764) & ". " & TEKST(1765) & " " & lsBegin & " " & TEKST(1766) & " " & lsEind, True, True)
+        Dim lsQuery As String = SetQueryNorratecPlanning(gsNorratecPlanningQuery).Replace("{datum begin}", lsBegin).Replace("{datum eind}", lsEind)
+        Dim oDS As New DataSet
+        Dim lsFouten As String = ""
+        SyncLock oConnection
+            dbOpenConnection()
+            Try
+                Dim oDA As New System.Data.OleDb.OleDbDataAdapter With {.SelectCommand = New System.Data.OleDb.OleDbCommand(lsQuery) With {.Connection = oConnection}}
+                oDA.Fill(oDS)
+            Catch ex As Exception
+                lsFouten = TEKST(1833) & ": " & ex.Message & vbCrLf
+            End Try
+            oConnection.Close()
+        End SyncLock
+
+        Dim lsToegewezen As String = ""
+        Dim loInspecteurs As New List(Of Integer)
+        For Each loRij As DataRow In If(oDS.Tables.Count > 0, oDS.Tables(0).Rows.Cast(Of DataRow), {})
+            Dim loPlanning As New NORRATECPlanning
+            With loPlanning
+                .Inspecteur = PlanningVeld(loRij, "inspecteur") : .liftnummer = PlanningVeld(loRij, "liftnummer") : .SoortKeur = PlanningVeld(loRij, "soort_keuring")
+                .liftIDAanvulling = PlanningVeld(loRij, "lift-id_aanvulling") : .LiftID = Val(PlanningVeld(loRij, "lift_id")) : .OrderID = PlanningVeld(loRij, "order_id")
+                .ISP = ""
+                For liKoppel As Integer = 1 To liNrKoppelLiftInsp
+                    For liCode As Integer = 1 To lsKoppelLiftInsp(liKoppel).NrCodering
+                        ' A coding is one or more "[column]=value" pairs that must all fit; EMPTY stands for an empty value.
+                        If .ISP = "" AndAlso System.Text.RegularExpressions.Regex.Matches(lsKoppelLiftInsp(liKoppel).Codering(liCode), "\[([^\]]+)\]=([^\[]*)").Cast(Of System.Text.RegularExpressions.Match).All(
+                            Function(m) String.Equals(PlanningVeld(loRij, m.Groups(1).Value), If(m.Groups(2).Value.Trim.ToUpper = "EMPTY", "", m.Groups(2).Value.Trim), StringComparison.OrdinalIgnoreCase)) Then .ISP = lsKoppelLiftInsp(liKoppel).Inspectie
+                    Next
+                Next
+                Dim lsInspecteur As String = .Inspecteur
+                Dim liInspecteur As Integer = Array.FindIndex(gsInspectorInfo, Function(i) i.Nickname <> "" AndAlso (String.Equals(i.Nickname, lsInspecteur, StringComparison.OrdinalIgnoreCase) Or String.Equals(i.Name, lsInspecteur, StringComparison.OrdinalIgnoreCase)))
+                Dim lsRegel As String = .OrderID & ", " & .liftnummer & ", " & .SoortKeur & ", " & .Inspecteur
+                Dim lsResultaat As String = ""
+                If liInspecteur < 1 Then
+                    lsFouten &= TEKST(1767) & " " & lsRegel & vbCrLf
+                ElseIf .ISP = "" Then
+                    lsFouten &= TEKST(1768) & " " & .LiftID & ": " & lsRegel & vbCrLf
+                ElseIf ToewijzenPocketLRS("TUVPLAN", .ISP, gsInspectorInfo(liInspecteur).Nickname, .OrderID, lsResultaat, .LiftID, sender) Then
+                    lsToegewezen &= gsInspectorInfo(liInspecteur).Nickname & ", " & lsResultaat & " (" & .ISP & ")" & vbCrLf
+                    If Not loInspecteurs.Contains(liInspecteur) Then loInspecteurs.Add(liInspecteur)
+                    If gsNORRATECPlanningShowInVoortgangToegewezen = "1" Then StatusText(TEKST(1797) & " " & gsInspectorInfo(liInspecteur).Nickname & ", " & lsResultaat & ".ISP", True, True)
+                Else
+                    lsFouten &= TEKST(1826) & " " & .ISP & ": " & lsRegel & vbCrLf
+                End If
+            End With
+        Next
+        ' ToewijzenPocketLRS keeps no history in TUVPLAN mode; the run saves it per inspector.
+        For Each liInspecteur As Integer In loInspecteurs
+            SaveHistory(liInspecteur)
+            LoadHistory(liInspecteur)
+        Next
+        If lsFouten <> "" And gsNorratecPlanningEmailFouten.Trim <> "" Then
+            Dim lsBericht As String = TEKST(1830) & " " & Format(Now, "dd-MM-yyyy HH:mm") & " " & TEKST(1831) & vbCrLf & lsToegewezen & vbCrLf & TEKST(1832) & vbCrLf & lsFouten
+            If SendMail(TEKST(1835), lsBericht, gsNorratecPlanningEmailFouten, gsNorratecPlanningEmailFouten, "", gsEmailSMTP, Val(gsEmailSMTPPort), gsEmailVan, gsEmailVanNaam, gsEmailVanAntwoordAdres, "") <> "0" Then StatusText(TEKST(1829), True, True)
+        End If
+        StatusText(TEKST(1770), True, True)
+        tmrPlanningNORRATEC.Enabled = True
+    End Sub
+
+    ''' <summary>The text of a column of a planning row, "" when the query has no such column or it is empty.</summary>
+    Private Function PlanningVeld(ByVal loRij As DataRow, ByVal lsKolom As String) As String
+        If Not loRij.Table.Columns.Contains(lsKolom) Then Return ""
+        Return loRij(lsKolom).ToString.Trim
+    End Function
+#End Region
 End Class

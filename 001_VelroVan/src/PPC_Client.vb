@@ -899,7 +899,7 @@ Public Class PPC_Client
                 Not File.Exists(lsDirectory & "PROBEC.CRY") And
                 Not File.Exists(lsDirectory & "Probis Asbest Eindcontrole 2016.exe") And
                 Not File.Exists(lsDirectory & "Probis Asbest Eindcontrole 2016.exe.config") And
-                Directory.GetFiles(lsDirectory, "*.opd").Length = 0) Then
+                Directory.GetFiles(lsDirectory, "*.OPD").Length = 0) Then
                             SendMessage("[NODATA]")
                         Else
                             PackageName = ""
@@ -1723,7 +1723,7 @@ errExit:
                                 DeleteFiles(gsDirDataSend & NickName & "\" & [Type] & "\", "*.OPD")
                             End If
                             If gbCommModus Or gbStartFromService Then
-                                Dim lsOpdrachtbonNaam As String = Format(DateTime.Now, "yyyyMMddHHmmss") & "_Opdrachtbon.opd"
+                                Dim lsOpdrachtbonNaam As String = Format(DateTime.Now, "yyyyMMddHHmmss") & "_Opdrachtbon.OPD"
                                 Dim lsOpdrachtbonPad As String = ProperPath(lsBestand.Substring(0, lsBestand.Length - "Opdrachtbon.opd".Length))
                                 Dim srOpdrachtbon As New StreamReader(lsBestand, Encoding.Default)
                                 Dim lsRegels() As String = Split(srOpdrachtbon.ReadToEnd, vbCrLf)
@@ -1736,7 +1736,7 @@ errExit:
                                     Next
                                 End If
                                 Dim fsOpdrachtbon As New FileStream(lsOpdrachtbonPad & lsOpdrachtbonNaam, FileMode.Create)
-                                Dim swOpdrachtbon As New StreamWriter(fsOpdrachtbon, Encoding.Default)
+                                Dim swOpdrachtbon As New StreamWriter(fsOpdrachtbon, Encoding.Default) With {.NewLine = vbCrLf}
                                 If lsRegels.Length > 0 Then
                                     For liRegel As Integer = 1 To lsRegels.Length
                                         If lsRegels(liRegel - 1) <> "" Then swOpdrachtbon.WriteLine(lsRegels(liRegel - 1))

@@ -133,9 +133,4 @@ Public Class HoofdmenuTests
         BijDialogen(Sub() frmHoofdmenu.mnExit1.PerformClick(), Function(f) Beantwoord(f, DialogResult.No))
         Assert.Equal(TEKST(16), Melding)
     End Sub
-
-    ''' <summary>Lets a timer of the window tick once.</summary>
-    Private Sub Klik_Timer(ByVal loTimer As Timer)
-        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(loTimer, {EventArgs.Empty})
-    End Sub
 End Class

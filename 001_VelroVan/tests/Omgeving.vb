@@ -101,6 +101,11 @@ Friend Module Omgeving
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(loControl, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Lets a timer of the window tick once.</summary>
+    Public Sub Klik_Timer(ByVal loTimer As Timer)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(loTimer, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>The text of the last message box answered by Beantwoord.</summary>
     Public Melding As String
 
