@@ -4,7 +4,7 @@
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 root=/tmp/ralvoria
-mkdir -p $root/config $root/db $root/Tussen/{Voortgang,Status,Wijzigingen,Opdrachtbonnen}
+mkdir -p $root/config $root/db $root/Tussen/{Voortgang,Status,Wijzigingen,Opdrachtbonnen} $root/Syrilin/{Import,Export,Backup}
 for d in Versturen Ontvangen Log Wijzig ResultatenPocketLRS DataPocketLRS ResultatenBST DataBST \
          ResultatenAsbest ResultatenEindcontrole DataAsbest APEXResults; do mkdir -p $root/$d; done
 cp -n "$here"/*.ini "$here"/*.xsd $root/config/ 2>/dev/null || true

@@ -344,4 +344,16 @@ Partial Public Class Hoofdmenu
         Return loRij(lsKolom).ToString.Trim
     End Function
 #End Region
+#Region "Syrilin"
+    ''' <summary>Imports the XML files Syrilin put in the import folder, as the service's timer does.</summary>
+    Private Sub tmrSyrilinImportVerwerken_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrSyrilinImportVerwerken.Tick
+        VelroVanService.NewTmrSyrilinImportVerwerken(sender)
+    End Sub
+
+    ''' <summary>Once, just after the start: the files left in the import folder while the program was not running.</summary>
+    Private Sub tmrVerwerkSyrilinAchtergebleven_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrVerwerkSyrilinAchtergebleven.Tick
+        tmrVerwerkSyrilinAchtergebleven.Enabled = False
+        VelroVanService.NewTmrSyrilinImportVerwerken(sender)
+    End Sub
+#End Region
 End Class

@@ -422,7 +422,7 @@ L0:
     End Sub
 
 
-    Public Sub NewTmrSyrilinImportVerwerken(ByVal sender As Object)
+    Public Shared Sub NewTmrSyrilinImportVerwerken(ByVal sender As Object)
         If giTimerSyrilinCount >= 20 Then
             ToLog("Timer Syrilin Import is running")
             giTimerSyrilinCount = 0

@@ -97,7 +97,7 @@ Public Class VerwerkXMLSyrilin
 
                 ' Strips the folder and the last extension: "C:\in\a.b.xml" gives "a.b", which is
                 ' stored as "a.b.XML" and overwrites an earlier copy.
-                Dim lsNaam As String = lsFile.Substring(lsFile.LastIndexOf("\") + 1)
+                Dim lsNaam As String = lsFile.Substring(lsFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                 lsNaam = lsNaam.Substring(0, lsNaam.LastIndexOf("."))
                 IO.File.Copy(lsFile, gsDirXMLSyrilinImportBackup & lsNaam & ".XML", True)
 

@@ -8,7 +8,7 @@ Public Class ServiceTests
         For Each lsFile As String In Directory.GetFiles(Path.Combine(Voorbeeld, "..", "src", "bin", "Debug", "net48"))
             File.Copy(lsFile, Path.Combine(lsProgram, Path.GetFileName(lsFile)))
         Next
-        File.WriteAllText(Path.Combine(lsProgram, "RALVORIAService.ini"), "[General]" & vbCrLf & "CommandLine=" & Path.Combine(Root, "config") & vbCrLf)
+        File.WriteAllText(Path.Combine(lsProgram, "RALVORIAService.ini"), "[General]" & vbCrLf & "CommandLine=" & Path.Combine(Root, "config") & vbCrLf & "[ModeActive]" & vbCrLf & "XMLSyrilin=1" & vbCrLf)
         Dim liPoort As Integer = VrijePoort()
         IniFile1.WriteString("TCP/IP", "PPC_port", liPoort.ToString)
 
@@ -27,6 +27,15 @@ Public Class ServiceTests
             Assert.Equal(0, Handheld(liPoort, "JAN", "POCKETLRS", "fetch", Path.Combine(Root, "jan")).Code)
             Assert.False(File.Exists(Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE18.ISP")))
             Assert.Contains("SEND|JAN|RONDE18.ISP|POCKETLRS||" & vbCrLf, Directory.GetFiles(Path.Combine(Root, "Tussen", "Status"), "*.ST").Select(Function(f) File.ReadAllText(f)))
+
+            ' With XMLSyrilin=1 the service imports what Syrilin drops in the import folder.
+            File.WriteAllText(Path.Combine(Root, "Syrilin", "Import", "A1.XML"), SyrilinTests.SyrilinXml("JAN", "P-1"))
+            ldTot = Now.AddSeconds(30)
+            Do Until File.Exists(Path.Combine(Root, "Syrilin", "Backup", "A1.XML")) Or Now > ldTot
+                Threading.Thread.Sleep(200)
+            Loop
+            Assert.True(File.Exists(Path.Combine(Root, "Versturen", "JAN", "ASBESTCE", "P-1.ASB")))
+            Assert.False(File.Exists(Path.Combine(Root, "Syrilin", "Import", "A1.XML")))
 
             ' The restart timer made the Semaphore folder; a token there ends the service with 1.
             File.WriteAllText(Path.Combine(Root, "Semaphore", "RESTART"), "")
