@@ -4,7 +4,7 @@
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 root=/tmp/ralvoria
-mkdir -p $root/config $root/db $root/Tussen/{Voortgang,Status,Wijzigingen,Opdrachtbonnen} $root/Syrilin/{Import,Export,Backup}
+mkdir -p $root/config $root/db $root/Tussen/{Voortgang,Status,Wijzigingen,Opdrachtbonnen} $root/Syrilin/{Import,Export,Backup} $root/Credo
 for d in Versturen Ontvangen Log Wijzig ResultatenPocketLRS DataPocketLRS ResultatenBST DataBST \
          ResultatenAsbest ResultatenEindcontrole DataAsbest APEXResults; do mkdir -p $root/$d; done
 cp -n "$here"/*.ini "$here"/*.xsd $root/config/ 2>/dev/null || true
@@ -14,6 +14,7 @@ cp -n "$here"/*.ini "$here"/*.xsd $root/config/ 2>/dev/null || true
 [ -f $root/db/Machines.mdb ] || sqlite3 $root/db/Machines.mdb < "$here/machine.sql"
 [ -f $root/db/ExportLRS.mdb ] || sqlite3 $root/db/ExportLRS.mdb < "$here/lrsexport.sql"
 cp -n "$here/RALVORIAService.ini" "$here/../src/bin/Debug/net48/" 2>/dev/null || true
+cp "$here/../src/bin/Debug/net48/HotspotEditor.exe" $root/ 2>/dev/null || true
 # The central log: MariaDB on this machine, under the server name the program connects to.
 grep -q " logserver.example" /etc/hosts || echo "127.0.0.1 logserver.example" >> /etc/hosts
 mysqladmin ping >/dev/null 2>&1 || service mariadb start >/dev/null

@@ -31,7 +31,7 @@ Partial Module Algemeen
                 File.Copy(lsHOTFileNaam, lsHOTFileNaam + "_Back", True)
                 File.Delete(lsHOTFileNaam)
                 Dim lsHOTNieuw As FileStream = New FileStream(lsHOTFileNaam, FileMode.Create)
-                Dim swHOTNieuw As StreamWriter = New StreamWriter(lsHOTNieuw, System.Text.Encoding.Default)
+                Dim swHOTNieuw As StreamWriter = New StreamWriter(lsHOTNieuw, System.Text.Encoding.Default) With {.NewLine = vbCrLf}
                 'OUD
                 Dim iAantalHotspots As Integer
                 ' Version 1.0 keeps the count at index 3 and version 1.1 at index 5, because 1.1

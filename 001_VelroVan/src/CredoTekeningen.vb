@@ -22,7 +22,7 @@ Public Class CredoTekeningen
             ' off, so a three-letter extension is assumed: "C:\data\pomp.abc" gives "pomp". A
             ' value shorter than four characters makes Substring throw. Every hotspot file name in
             ' this form is built from this value.
-            CredoFilenaam = value.Substring(value.LastIndexOf("\") + 1)
+            CredoFilenaam = value.Substring(value.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             CredoFilenaam = CredoFilenaam.Substring(0, CredoFilenaam.Length - 4)
         End Set
     End Property
@@ -125,7 +125,7 @@ Public Class CredoTekeningen
                                 ' same file. Mixed ".Hot"/".HOT" casing only matches because
                                 ' Windows file names are case-insensitive.
                                 lsString2 = lsString.Substring(0, lsString.Length - 4)
-                                lsString2 = lsString2 & "_#CRE#_" & CredoFilenaam & ".Hot"
+                                lsString2 = lsString2 & "_#CRE#_" & CredoFilenaam & ".HOT"
                                 If Not System.IO.File.Exists(lsString2) Then
                                     Me.treDrawings.Nodes.Item(Me.treDrawings.Nodes.Count - 1).ForeColor = Color.Blue
                                 End If
@@ -162,7 +162,7 @@ Public Class CredoTekeningen
 
         Dim lsString2 As String = node.Text
         lsString2 = lsString2.Substring(0, lsString2.Length - 4)
-        lsString2 = lsString2 & "_#CRE#_" & CredoFilenaam & ".Hot"
+        lsString2 = lsString2 & "_#CRE#_" & CredoFilenaam & ".HOT"
         If Not System.IO.File.Exists(lsString2) Then
             Me.btnDeleteHotspots.Enabled = False
         End If
@@ -185,7 +185,7 @@ Public Class CredoTekeningen
         If lsDirectoryLaatst = "" Then
             If Me.treDrawings.Nodes.Count > 0 Then
                 lsDirectoryLaatst = Me.treDrawings.Nodes.Item(0).FullPath
-                lsDirectoryLaatst = lsDirectoryLaatst.Substring(0, lsDirectoryLaatst.LastIndexOf("\") + 1)
+                lsDirectoryLaatst = lsDirectoryLaatst.Substring(0, lsDirectoryLaatst.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             End If
         End If
         If Not System.IO.Directory.Exists(lsDirectoryLaatst) Then
@@ -258,25 +258,25 @@ Public Class CredoTekeningen
                 Dim lsFound As String = ""
                 Dim lbFound As Boolean
 
-                lsBestand2 = lsBestand.Substring(lsBestand.LastIndexOf("\") + 1)
+                lsBestand2 = lsBestand.Substring(lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                 lsBestand2 = lsBestand2.Substring(0, lsBestand2.Length - 4)
 
-                lsBestand3 = lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
-                lsBestand4 = lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & ".HOT"
+                lsBestand3 = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
+                lsBestand4 = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & ".HOT"
                 lbFound = False
                 lsFound = ""
 
                 ' When lbFound ends False here, lsBestand3 does not exist, so the copy at 602
                 ' cannot collide with it.
                 If System.IO.File.Exists(lsBestand3) Then
-                    lsFound = lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
+                    lsFound = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
                     lbFound = True
                 End If
 
                 If Not lbFound Then
 
                     Dim HotspotFiles() As String
-                    HotspotFiles = System.IO.Directory.GetFiles(lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1), lsBestand2 & "_#CRE#_*.HOT")
+                    HotspotFiles = System.IO.Directory.GetFiles(lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1), lsBestand2 & "_#CRE#_*.HOT")
                     ' A plain .HOT file is offered on its own only when no "_#CRE#_" file exists
                     ' for this drawing.
                     If System.IO.File.Exists(lsBestand4) And HotspotFiles.Length = 0 Then
@@ -344,7 +344,7 @@ Public Class CredoTekeningen
                                 If lsFound = TEKST(1950) Then
                                     lsFound = HotspotFiles(HotspotFiles.Length - 1)
                                 Else
-                                    lsFound = lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & "_#CRE#_" & lsFound & ".HOT"
+                                    lsFound = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & lsFound & ".HOT"
                                 End If
 
                                 lbFound = True
@@ -358,8 +358,8 @@ Public Class CredoTekeningen
                 If lsFound <> "" Then
                     ' A choice without a folder, meaning no backslash past the first character, is
                     ' placed in the drawing's folder.
-                    If lsFound.IndexOf("\") < 1 Then
-                        lsFound = lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsFound
+                    If lsFound.IndexOf(IO.Path.DirectorySeparatorChar) < 0 Then
+                        lsFound = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsFound
                     End If
                     If Not lsFound.ToUpper.EndsWith(".HOT") Then
                         lsFound = lsFound & ".HOT"
@@ -387,7 +387,7 @@ Public Class CredoTekeningen
                         On Error Resume Next
                         System.IO.File.Delete(lsBestand3)
                         Dim fs As New System.IO.FileStream(lsBestand3, IO.FileMode.Create, IO.FileAccess.Write)
-                        Dim sw As New System.IO.StreamWriter(fs)
+                        Dim sw As New System.IO.StreamWriter(fs) With {.NewLine = vbCrLf}
                         For liRegel As Integer = 0 To Record.Length - 1
                             sw.WriteLine(Record(liRegel))
                         Next
@@ -406,7 +406,7 @@ Public Class CredoTekeningen
                 ' the list may lack the entry.
                 On Error Resume Next
                 Dim fs2 As New System.IO.FileStream(CredoBestandOrg.Substring(0, CredoBestandOrg.Length - 3) & "CRI", IO.FileMode.Append)
-                Dim sw2 As New System.IO.StreamWriter(fs2)
+                Dim sw2 As New System.IO.StreamWriter(fs2) With {.NewLine = vbCrLf}
                 sw2.WriteLine(lsBestand & "|" & lsHoofdAfwijking & "|")
                 sw2.Close()
                 fs2.Close()
@@ -463,7 +463,7 @@ Public Class CredoTekeningen
         System.IO.File.Delete(CredoBestandOrg.Substring(0, CredoBestandOrg.Length - 3) & "CRI")
 
         Dim fs As New System.IO.FileStream(CredoBestandOrg.Substring(0, CredoBestandOrg.Length - 3) & "CRI", IO.FileMode.Create)
-        Dim sw As New System.IO.StreamWriter(fs)
+        Dim sw As New System.IO.StreamWriter(fs) With {.NewLine = vbCrLf}
 
         For liCntr = 0 To Record.Length - 1
             If Record(liCntr) <> "" Then
@@ -503,15 +503,15 @@ Public Class CredoTekeningen
         End If
 
         lsBestand = Me.treDrawings.SelectedNode.FullPath
-        lsBestand2 = lsBestand.Substring(lsBestand.LastIndexOf("\") + 1)
+        lsBestand2 = lsBestand.Substring(lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         lsBestand2 = lsBestand2.Substring(0, lsBestand2.Length - 4)
-        Dim lsBestand3 As String = lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
+        Dim lsBestand3 As String = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
         ' Bewaar het inspectierecord
-        System.IO.File.Delete(lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".BAKDEL")
+        System.IO.File.Delete(lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".BAKDEL")
         ' File.Copy does not overwrite, so the previous backup is deleted first. Only one backup
         ' per drawing and data file is kept.
         If System.IO.File.Exists(lsBestand3) Then
-            System.IO.File.Copy(lsBestand3, lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".BAKDEL")
+            System.IO.File.Copy(lsBestand3, lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".BAKDEL")
             System.IO.File.Delete(lsBestand3)
         End If
 
@@ -539,15 +539,15 @@ Public Class CredoTekeningen
         lsParam = lsParam & CredoBestandOrg & "|"
 
         lsBestand = Me.treDrawings.SelectedNode.FullPath
-        lsBestand2 = lsBestand.Substring(lsBestand.LastIndexOf("\") + 1)
+        lsBestand2 = lsBestand.Substring(lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         lsBestand2 = lsBestand2.Substring(0, lsBestand2.Length - 4)
-        Dim lsBestand3 As String = lsBestand.Substring(0, lsBestand.LastIndexOf("\") + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
+        Dim lsBestand3 As String = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
         lsParam = lsParam & lsBestand3 & "|"
 
         'Controleren of er een Credo Projectbestand in de map terug te vinden is. Zo niet dan aanmaken.
         If Not System.IO.File.Exists(lsBestand3) Then
             Dim fs As New IO.FileStream(lsBestand3, IO.FileMode.Create, IO.FileAccess.Write)
-            Dim sw As New IO.StreamWriter(fs)
+            Dim sw As New IO.StreamWriter(fs) With {.NewLine = vbCrLf}
             sw.WriteLine("2.0")
             sw.WriteLine(lsBestand)
             sw.WriteLine(CredoFilenaam)
@@ -574,9 +574,9 @@ Public Class CredoTekeningen
         ' selected one. They go into one USC file next to the selected hotspot file.
         For ix As Integer = 1 To Me.treDrawings.Nodes.Count
             Dim xlsBestand As String = Me.treDrawings.Nodes(ix - 1).FullPath
-            Dim xlsBestand2 As String = xlsBestand.Substring(xlsBestand.LastIndexOf("\") + 1)
+            Dim xlsBestand2 As String = xlsBestand.Substring(xlsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             xlsBestand2 = xlsBestand2.Substring(0, xlsBestand2.Length - 4)
-            Dim xlsBestand3 As String = xlsBestand.Substring(0, xlsBestand.LastIndexOf("\") + 1) & xlsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
+            Dim xlsBestand3 As String = xlsBestand.Substring(0, xlsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & xlsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
 
             Dim HotspotFile As String = xlsBestand3
 
@@ -637,7 +637,7 @@ Public Class CredoTekeningen
         ' removed before the editor starts.
         System.IO.File.Delete(lsBestand3 & "_FINISH")
 
-        Dim SF_Start As New Diagnostics.ProcessStartInfo(gsDirHotspotEditor, lsParam)
+        Dim SF_Start As New Diagnostics.ProcessStartInfo(gsDirHotspotEditor, lsParam.Replace("\", IO.Path.DirectorySeparatorChar))
         SF_Start.RedirectStandardOutput = True
         SF_Start.WindowStyle = ProcessWindowStyle.Maximized
         SF_Start.UseShellExecute = False
@@ -668,7 +668,7 @@ Public Class CredoTekeningen
 
         Dim lsString3 As String = lsBestand
         lsString3 = lsString3.Substring(0, lsString3.Length - 4)
-        lsString3 = lsString3 & "_#CRE#_" & CredoFilenaam & ".Hot"
+        lsString3 = lsString3 & "_#CRE#_" & CredoFilenaam & ".HOT"
 
         ' When a hotspot file exists after editing, the drawing is marked status 1. SetColorList
         ' also refreshes the list.
@@ -758,7 +758,7 @@ Public Class CredoTekeningen
         System.IO.File.Delete(CredoBestandOrg.Substring(0, CredoBestandOrg.Length - 3) & "CRI")
 
         Dim fs As New System.IO.FileStream(CredoBestandOrg.Substring(0, CredoBestandOrg.Length - 3) & "CRI", IO.FileMode.Create)
-        Dim sw As New System.IO.StreamWriter(fs)
+        Dim sw As New System.IO.StreamWriter(fs) With {.NewLine = vbCrLf}
 
         For liCntr = 0 To Record.Length - 1
             If Record(liCntr) <> "" Then
@@ -836,7 +836,7 @@ Public Class CredoTekeningen
         If lsDirectoryLaatst = "" Then
             If Me.treDrawings.Nodes.Count > 0 Then
                 lsDirectoryLaatst = Me.treDrawings.Nodes.Item(0).FullPath
-                lsDirectoryLaatst = lsDirectoryLaatst.Substring(0, lsDirectoryLaatst.LastIndexOf("\") + 1)
+                lsDirectoryLaatst = lsDirectoryLaatst.Substring(0, lsDirectoryLaatst.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             End If
         End If
         If Not System.IO.Directory.Exists(lsDirectoryLaatst) Then
@@ -951,7 +951,7 @@ Public Class CredoTekeningen
             On Error Resume Next
 
             Dim fs As New System.IO.FileStream(CredoBestandOrg.Substring(0, CredoBestandOrg.Length - 3) & "CRI", IO.FileMode.Append)
-            Dim sw As New System.IO.StreamWriter(fs)
+            Dim sw As New System.IO.StreamWriter(fs) With {.NewLine = vbCrLf}
             ' Clipboard drawings always start with status 3 (blue), and no hotspot files are
             ' searched.
             sw.WriteLine(lsBestand & "|" & lsHoofdAfwijking & "|")

@@ -590,7 +590,7 @@ ErrorMessage:
         End If
 
         ' The config directory is the only argument. The ini file checked above must be in it.
-        s = New ProcessStartInfo(ProperPath(gsDirProgram) & "Credo2CRE.exe", gsDirConfig)
+        s = New ProcessStartInfo(ProperPath(gsDirProgram) & "Credo2CRE.exe", gsDirConfig.Replace("\", Path.DirectorySeparatorChar))
         s.RedirectStandardOutput = True
         s.WindowStyle = ProcessWindowStyle.Normal
         ' RedirectStandardOutput requires UseShellExecute to be False. The method returns right

@@ -131,7 +131,7 @@ Partial Public Class Hoofdmenu
                     ' Keeps only the file name without folder and extension: "D:\in\LIFT01.X"
                     ' becomes "LIFT01". The name must contain a dot, because Substring(0, -1)
                     ' throws.
-                    lsNameFile = lsNameFile.Substring(lsNameFile.LastIndexOf("\") + 1)
+                    lsNameFile = lsNameFile.Substring(lsNameFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                     lsNameFile = lsNameFile.Substring(0, lsNameFile.LastIndexOf("."))
                     System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
                     Application.DoEvents()

@@ -28,7 +28,7 @@ Friend Module Omgeving
         gbStartFromService = lbService
         gbCommModus = False
         gsDirConfig = ProperPath(Path.Combine(Root, "config"))
-        gsDirProgram = Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory)
+        gsDirProgram = Path.GetDirectoryName(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "."))
         StelDefaultsIn()
         LAADTEKST(0)
         ' The modules as Main2 sets them after the licence check.
