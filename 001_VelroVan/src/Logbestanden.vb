@@ -69,7 +69,7 @@ Public Class Logbestanden
                         ' becomes ".5", then 0.5, shown as "0.5 kB".
                         liSize = Format(liSize, "#.0")
                         lsLine = liSize.ToString & " kB"
-                    ElseIf liSize > 1 Then
+                    ElseIf liSize >= 1 Then
                         liSize = Format(liSize, "#")
                         lsLine = liSize.ToString & " kB"
                     End If
@@ -127,7 +127,7 @@ Public Class Logbestanden
         ' 12-13, 15-16 and 18-19 for the time.
         lsLogFile = Mid(lsLogFile, 7, 4) & Mid(lsLogFile, 4, 2) & Mid(lsLogFile, 1, 2) & Mid(lsLogFile, 12, 2) & Mid(lsLogFile, 15, 2) & Mid(lsLogFile, 18, 2)
         ' gsDirLogFiles is joined without a separator, so it must end with one.
-        lsLogFile = gsDirLogFiles & lsLogFile & ".log"
+        lsLogFile = gsDirLogFiles & lsLogFile & ".LOG"
 
         Cursor.Current = Cursors.WaitCursor
 

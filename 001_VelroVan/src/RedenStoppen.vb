@@ -45,7 +45,7 @@ Public Class RedenStoppen
         If gsDumpfile <> "" Then
             Try
                 Dim encrypttofile As System.IO.FileStream = New System.IO.FileStream(gsDumpfile, IO.FileMode.Append, IO.FileAccess.Write)
-                Dim streamwriter As New IO.StreamWriter(encrypttofile)
+                Dim streamwriter As New IO.StreamWriter(encrypttofile) With {.NewLine = vbCrLf}
                 streamwriter.WriteLine("Naam opstarter: " & txtNaam.Text.Trim)
                 streamwriter.WriteLine("Reden afsluiten: " & txtReden.Text.Trim)
                 streamwriter.Close()

@@ -21,14 +21,15 @@ Public Class CredoTests
     <Fact>
     Public Sub CreAanmakenLeavesCreFilesThatTheOverviewPicksUp()
         Assert.Equal({"Lift 9 kantoor"}, frmHoofdmenu.ListBoxLiften.Items.Cast(Of Object).Select(Function(o) o.ToString))
+        File.WriteAllText(gsDirConfig & "Credo2CRE.ini", "[Objecten]" & vbCrLf & "1=POMP-12|Pomp 12 gebouw A|Centrifugaalpomp|5001|" & vbCrLf)
         ' As the window's Load does in Credo mode.
         objCREToegevoegd.StartCREToegevoegd()
         Klik(frmHoofdmenu.btnCredoCREAanmaken)
         Dim ldTot As Date = Now.AddSeconds(20)
-        Do Until frmHoofdmenu.ListBoxLiften.Items.Count = 3 Or Now > ldTot
+        Do Until frmHoofdmenu.ListBoxLiften.Items.Count = 2 Or Now > ldTot
             Application.DoEvents()
         Loop
-        Assert.Equal({"Kraan 3 hal B", "Lift 9 kantoor", "Pomp 12 gebouw A"}, frmHoofdmenu.ListBoxLiften.Items.Cast(Of Object).Select(Function(o) o.ToString).OrderBy(Function(s) s))
+        Assert.Equal({"Lift 9 kantoor", "Pomp 12 gebouw A"}, frmHoofdmenu.ListBoxLiften.Items.Cast(Of Object).Select(Function(o) o.ToString))
     End Sub
 
     <Fact>

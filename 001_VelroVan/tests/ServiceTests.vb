@@ -16,7 +16,7 @@ Public Class ServiceTests
         Try
             Dim lsRunning As String = Path.Combine(Root, "Tussen", "Status", "RUNNING.RUN")
             Dim ldTot As Date = Now.AddSeconds(30)
-            Do Until File.Exists(lsRunning) Or Now > ldTot
+            Do Until (File.Exists(lsRunning) AndAlso File.ReadAllText(lsRunning).Contains("gsDirConfig=")) Or Now > ldTot
                 Threading.Thread.Sleep(200)
             Loop
             Assert.True(File.Exists(lsRunning), "OnStart did not start the heartbeat")

@@ -55,9 +55,17 @@ Public Class SyrilinTests
         Dim lsResultaat As String = Path.Combine(Root, "P-1.ASB")
         File.WriteAllText(lsResultaat, "1|Dak|" & vbCrLf & "2|Asbest|" & vbCrLf)
         Assert.Equal(0, Handheld(gsPPCPort, "JAN", "ASBESTCE", "push", lsResultaat).Code)
-
+        ' The server handles the result after it has taken it in.
         Dim loXml As New Xml.XmlDocument
-        loXml.Load(Path.Combine(Root, "Syrilin", "Export", "P-1.XML"))
+        Dim ldTot As Date = Now.AddSeconds(15)
+        Do
+            Application.DoEvents()
+            Try
+                loXml.Load(Path.Combine(Root, "Syrilin", "Export", "P-1.XML"))
+                Exit Do
+            Catch ex As Exception When Now < ldTot
+            End Try
+        Loop
         Assert.Equal("P-1", loXml.SelectSingleNode("/Syrilin/Project").InnerText)
         Assert.Equal({"1|Dak|", "2|Asbest|"}, loXml.SelectNodes("/Syrilin/Regel").Cast(Of Xml.XmlNode).Select(Function(n) n.InnerText))
     End Sub
