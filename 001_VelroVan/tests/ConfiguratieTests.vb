@@ -7,20 +7,15 @@ Public Class ConfiguratieTests
 
     ''' <summary>Opens the dialog and runs loActie on it, with the further dialog answers given.</summary>
     Private Sub Instellingen(ByVal loActie As Action(Of Configuratie), ParamArray loAntwoorden() As Func(Of Form, Boolean))
-        Dim loActies As New List(Of Func(Of Form, Boolean)) From {
-            Function(f)
-                If Not TypeOf f Is Configuratie Then Return False
+        InVenster(Of Configuratie)(Sub() frmHoofdmenu.mnConfigWijzig.PerformClick(),
+            Sub(f)
                 Try
-                    loActie(DirectCast(f, Configuratie))
+                    loActie(f)
                 Finally
                     ' Closed without the "close without saving?" question, also when the action fails.
                     gbNietReageren = True
-                    If f.Visible Then f.Close()
                 End Try
-                Return True
-            End Function}
-        loActies.AddRange(loAntwoorden)
-        BijDialogen(Sub() frmHoofdmenu.mnConfigWijzig.PerformClick(), loActies.ToArray)
+            End Sub, loAntwoorden)
     End Sub
 
     <Fact>

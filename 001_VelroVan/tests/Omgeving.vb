@@ -91,6 +91,22 @@ Friend Module Omgeving
         loTimers.ForEach(Sub(t) t.Stop())
     End Sub
 
+    ''' <summary>Runs loActie on the dialog of type T that loOpen shows, then closes it.</summary>
+    Public Sub InVenster(Of T As Form)(ByVal loOpen As Action, ByVal loActie As Action(Of T), ParamArray loAntwoorden() As Func(Of Form, Boolean))
+        Dim loActies As New List(Of Func(Of Form, Boolean)) From {
+            Function(f)
+                If Not TypeOf f Is T Then Return False
+                Try
+                    loActie(DirectCast(f, T))
+                Finally
+                    If f.Visible Then f.Close()
+                End Try
+                Return True
+            End Function}
+        loActies.AddRange(loAntwoorden)
+        BijDialogen(loOpen, loActies.ToArray)
+    End Sub
+
     ''' <summary>Inspector liVolg's send list (liMode 0) or received list (liMode 1) in the main window.</summary>
     Public Function Geschiedenis(ByVal liVolg As Integer, ByVal liMode As Integer) As ListView
         Return DirectCast(frmHoofdmenu.TabControl1.TabPages(gsInspectorInfo(liVolg).Tab).Controls(0).Controls("SplitContainer1").Controls(liMode).Controls(0).Controls(0), ListView)

@@ -5,22 +5,6 @@ Public Class VenstersTests
         Venster()
     End Sub
 
-    ''' <summary>Runs loActie on the dialog of type T that loOpen shows, then closes it.</summary>
-    Private Sub InVenster(Of T As Form)(ByVal loOpen As Action, ByVal loActie As Action(Of T), ParamArray loAntwoorden() As Func(Of Form, Boolean))
-        Dim loActies As New List(Of Func(Of Form, Boolean)) From {
-            Function(f)
-                If Not TypeOf f Is T Then Return False
-                Try
-                    loActie(DirectCast(f, T))
-                Finally
-                    If f.Visible Then f.Close()
-                End Try
-                Return True
-            End Function}
-        loActies.AddRange(loAntwoorden)
-        BijDialogen(loOpen, loActies.ToArray)
-    End Sub
-
     <Fact>
     Public Sub LogFilesAreListedNewestFirstWithTheirSize()
         File.WriteAllText(Path.Combine(gsDirLogFiles, "20261201120000.LOG"), New String("x"c, 1024))
