@@ -25,10 +25,7 @@ Public Class CredoTests
         ' As the window's Load does in Credo mode.
         objCREToegevoegd.StartCREToegevoegd()
         Klik(frmHoofdmenu.btnCredoCREAanmaken)
-        Dim ldTot As Date = Now.AddSeconds(20)
-        Do Until frmHoofdmenu.ListBoxLiften.Items.Count = 2 Or Now > ldTot
-            Application.DoEvents()
-        Loop
+        WachtTot(Function() frmHoofdmenu.ListBoxLiften.Items.Count = 2, 20)
         Assert.Equal({"Lift 9 kantoor", "Pomp 12 gebouw A"}, frmHoofdmenu.ListBoxLiften.Items.Cast(Of Object).Select(Function(o) o.ToString))
     End Sub
 

@@ -96,10 +96,7 @@ Public Class DatabaseTests
         File.WriteAllText(Path.Combine(gsDirOpdrachtbonnenTussenbestand, "20261215120000_Opdrachtbon.OPD"),
                           "W1|A|2|RONDE17||BC-7|1|JAN|POCKETLRS|" & vbCrLf & "W2|B|2|RONDE17||BC-8|1|JAN|POCKETLRS|" & vbCrLf)
         Dim lsMap As String = Path.Combine(Root, "Versturen", "JAN", "POCKETLRS")
-        Dim ldTot As Date = Now.AddSeconds(20)
-        Do Until File.Exists(Path.Combine(lsMap, "W2#B#2.OPD")) Or Now > ldTot
-            Application.DoEvents()
-        Loop
+        WachtTot(Function() File.Exists(Path.Combine(lsMap, "W2#B#2.OPD")), 20)
         Dim Regels = Function(lsFile As String) File.ReadAllLines(Path.Combine(lsMap, lsFile)).Select(Function(r) r.Trim(ChrW(&HFEFF))).ToArray
         Assert.Equal({"L-200 Gouda BC-7", "2", "RONDE17", "BC-7"}, Regels("W1#A#2.OPD"))
         Assert.Equal({"TYPE 2", "L-200", "Markt 2", "Gouda", "CODE=BARCODE BC-7", "CODE=FABRIKAAT Kone", "CODE=MODEL MonoSpace"}, Regels("L-200 Gouda BC-7.ISD").Take(7))

@@ -10,11 +10,7 @@ Public Class EmailTests
             Dim lsLwi As String = Path.Combine(gsDirWijzigingenTussenbestand, "LIFT12_0001.LWI")
             File.WriteAllText(lsLwi, "Lift 12" & vbCrLf & "Kooi" & vbCrLf & "Deur sluit slecht" & vbCrLf & "foto1.jpg##foto2.jpg" & vbCrLf)
             File.WriteAllText(lsLwi & "2", "JAN" & vbCrLf)
-            Dim ldTot As Date = Now.AddSeconds(15)
-            Do While File.Exists(lsLwi) And Now < ldTot
-                Application.DoEvents()
-                Threading.Thread.Sleep(50)
-            Loop
+            WachtTot(Function() Not File.Exists(lsLwi), 15)
 
             Assert.Single(loSmtp.Berichten)
             Assert.Contains("Subject: " & TEKST(381) & " JAN", loSmtp.Berichten(0))

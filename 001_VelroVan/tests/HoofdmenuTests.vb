@@ -15,10 +15,7 @@ Public Class HoofdmenuTests
         ' With SelectieInspecteurs=1 each click toggles; the timer lets the same node be clicked again.
         gsInspecteursLijstMultiSelect = "1"
         loTree.SelectedNode = loTree.Nodes(0)
-        Dim ldTot As Date = Now.AddSeconds(3)
-        Do Until loTree.SelectedNode Is Nothing Or Now > ldTot
-            Application.DoEvents()
-        Loop
+        WachtTot(Function() loTree.SelectedNode Is Nothing, 3)
         Assert.Equal({DefBackColor, DefBackColor}, loTree.Nodes.Cast(Of TreeNode).Select(Function(n) n.BackColor))
         loTree.SelectedNode = loTree.Nodes(1)
         Assert.Equal(loTree.BackColor, loTree.Nodes(1).BackColor)
@@ -98,10 +95,7 @@ Public Class HoofdmenuTests
         frmHoofdmenu.tmrInternetVerbinding.Interval = 1
         For liTick As Integer = 1 To 2
             frmHoofdmenu.tmrInternetVerbinding.Enabled = True
-            Dim ldTot As Date = Now.AddSeconds(15)
-            Do While frmHoofdmenu.ListBoxProgress.Items.Count = liRegels And Now < ldTot
-                Application.DoEvents()
-            Loop
+            WachtTot(Function() frmHoofdmenu.ListBoxProgress.Items.Count <> liRegels, 15)
             frmHoofdmenu.tmrInternetVerbinding.Enabled = False
         Next
         Assert.Equal(liRegels + 1, frmHoofdmenu.ListBoxProgress.Items.Count)

@@ -142,14 +142,19 @@ Friend Module Omgeving
                                                     End SyncLock
                                                 End Sub
         loProces.BeginOutputReadLine()
-        Dim ldTot As Date = Now.AddSeconds(60)
-        Do Until loProces.HasExited Or Now > ldTot
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
+        WachtTot(Function() loProces.HasExited, 60)
         loProces.WaitForExit()
         Return (loProces.ExitCode, loUitvoer.ToString)
     End Function
+
+    ''' <summary>Lets the window's events and timers run until lbKlaar holds, at most liSeconden seconds.</summary>
+    Public Sub WachtTot(ByVal lbKlaar As Func(Of Boolean), ByVal liSeconden As Integer)
+        Dim ldTot As Date = Now.AddSeconds(liSeconden)
+        Do Until lbKlaar() Or Now > ldTot
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
 
     Public Function VrijePoort() As Integer
         Dim loListener As New TcpListener(Net.IPAddress.Loopback, 0)

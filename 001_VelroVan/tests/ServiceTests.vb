@@ -15,10 +15,7 @@ Public Class ServiceTests
         Dim loService As Process = Process.Start(New ProcessStartInfo("mono-service", "--no-daemon -l:" & Path.Combine(Root, "service.lock") & " VelroVanService.exe") With {.WorkingDirectory = lsProgram, .UseShellExecute = False})
         Try
             Dim lsRunning As String = Path.Combine(Root, "Tussen", "Status", "RUNNING.RUN")
-            Dim ldTot As Date = Now.AddSeconds(30)
-            Do Until (File.Exists(lsRunning) AndAlso File.ReadAllText(lsRunning).Contains("gsDirConfig=")) Or Now > ldTot
-                Threading.Thread.Sleep(200)
-            Loop
+            WachtTot(Function() File.Exists(lsRunning) AndAlso File.ReadAllText(lsRunning).Contains("gsDirConfig="), 30)
             Assert.True(File.Exists(lsRunning), "OnStart did not start the heartbeat")
             Assert.Contains("gsDirConfig=" & gsDirConfig, File.ReadAllText(lsRunning))
             ' A handheld fetches its round through the service, which leaves the status for the window.
@@ -30,10 +27,7 @@ Public Class ServiceTests
 
             ' With XMLSyrilin=1 the service imports what Syrilin drops in the import folder.
             File.WriteAllText(Path.Combine(Root, "Syrilin", "Import", "A1.XML"), SyrilinTests.SyrilinXml("JAN", "P-1"))
-            ldTot = Now.AddSeconds(30)
-            Do Until File.Exists(Path.Combine(Root, "Syrilin", "Backup", "A1.XML")) Or Now > ldTot
-                Threading.Thread.Sleep(200)
-            Loop
+            WachtTot(Function() File.Exists(Path.Combine(Root, "Syrilin", "Backup", "A1.XML")), 30)
             Assert.True(File.Exists(Path.Combine(Root, "Versturen", "JAN", "ASBESTCE", "P-1.ASB")))
             Assert.False(File.Exists(Path.Combine(Root, "Syrilin", "Import", "A1.XML")))
 
