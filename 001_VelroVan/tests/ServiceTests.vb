@@ -22,12 +22,17 @@ Public Class ServiceTests
             Directory.CreateDirectory(Path.Combine(Root, "Versturen", "JAN", "POCKETLRS"))
             File.WriteAllText(Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE18.ISP"), "1|R-18|")
             Assert.Equal(0, Handheld(liPoort, "JAN", "POCKETLRS", "fetch", Path.Combine(Root, "jan")).Code)
-            Assert.False(File.Exists(Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE18.ISP")))
-            Assert.Contains("SEND|JAN|RONDE18.ISP|POCKETLRS||" & vbCrLf, Directory.GetFiles(Path.Combine(Root, "Tussen", "Status"), "*.ST").Select(Function(f) File.ReadAllText(f)))
+            ' The server removes the sent file and writes the status on its own thread after the fetch.
+            Dim lsRonde As String = Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE18.ISP")
+            Dim loStatus As Func(Of IEnumerable(Of String)) = Function() Directory.GetFiles(Path.Combine(Root, "Tussen", "Status"), "*.ST").Select(Function(f) File.ReadAllText(f))
+            WachtTot(Function() Not File.Exists(lsRonde) AndAlso loStatus().Contains("SEND|JAN|RONDE18.ISP|POCKETLRS||" & vbCrLf), 30)
+            Assert.False(File.Exists(lsRonde))
+            Assert.Contains("SEND|JAN|RONDE18.ISP|POCKETLRS||" & vbCrLf, loStatus())
 
             ' With XMLSyrilin=1 the service imports what Syrilin drops in the import folder.
             File.WriteAllText(Path.Combine(Root, "Syrilin", "Import", "A1.XML"), SyrilinTests.SyrilinXml("JAN", "P-1"))
-            WachtTot(Function() File.Exists(Path.Combine(Root, "Syrilin", "Backup", "A1.XML")), 30)
+            ' The import copies the file to the backup folder first and then deletes it.
+            WachtTot(Function() File.Exists(Path.Combine(Root, "Syrilin", "Backup", "A1.XML")) AndAlso Not File.Exists(Path.Combine(Root, "Syrilin", "Import", "A1.XML")), 30)
             Assert.True(File.Exists(Path.Combine(Root, "Versturen", "JAN", "ASBESTCE", "P-1.ASB")))
             Assert.False(File.Exists(Path.Combine(Root, "Syrilin", "Import", "A1.XML")))
 
