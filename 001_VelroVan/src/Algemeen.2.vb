@@ -17,6 +17,13 @@ Partial Module Algemeen
     <STAThread()>
     Public Sub Main()
         Main2()
+        ' Comm mode hides the main window, which ends its ShowDialog; its timers run on in this loop
+        ' until EndApp or Ctrl+C ends the program. Mono destroys the window's handle when ShowDialog
+        ' ends, and the handheld sessions invoke on it, so it is made again first.
+        If gbCommModus Then
+            Dim loHandle As IntPtr = frmHoofdmenu.Handle
+            Application.Run()
+        End If
     End Sub
 
     Public Sub Main2()
