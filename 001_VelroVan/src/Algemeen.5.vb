@@ -339,6 +339,8 @@ Partial Module Algemeen
         ' calls can show it again.
         Dim f As Inputb = frmInputbox
         f.Text = Trim(lsTitle)
+        ' With the title set, the designed client area is kept under Mono (see Splash).
+        f.ClientSize = f.ClientSize
         f.lblQuestion.Text = Trim(lsQuestion)
         f.txtAnswer.Text = Trim(lsDefault)
         f.ShowDialog()
@@ -359,6 +361,8 @@ Partial Module Algemeen
         Dim f As New InputbList
         With f
             .Text = Trim(lsTitle)
+            ' With the title set, the designed client area is kept under Mono (see Splash).
+            .ClientSize = .ClientSize
             .lblQuestion.Text = Trim(lsQuestion)
             .BackColor = SystemColors.Control
 

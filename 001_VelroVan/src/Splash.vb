@@ -59,6 +59,10 @@ Public Class Splash
             End Try
             Me.Visible = False
             Me.Hide()
+            ' Mono sizes a form without control box from its client size while its title is still empty,
+            ' so the title bar later takes room from the client area; setting the client size again with
+            ' the title in place keeps the designed client area, as Windows does. The input boxes do the same.
+            Algemeen.frmRedenStoppen.ClientSize = Algemeen.frmRedenStoppen.ClientSize
             If gbWriteConsole = False And gbPlanningModus = False Then Algemeen.frmRedenStoppen.ShowDialog()
             Algemeen.frmHoofdmenu.NorratecPlanningSetTimers("START")
 

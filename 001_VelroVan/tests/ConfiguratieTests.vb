@@ -97,11 +97,15 @@ Public Class ConfiguratieTests
                          lsPoorten = String.Join(",", f.lstFTPFlex.Items.Cast(Of Object))
                      End Sub)
         Assert.Equal("2100,2200", lsPoorten)
+        Assert.True(mbOKBinnen, "the input box's OK button lies outside its client area")
     End Sub
+
+    Private mbOKBinnen As Boolean
 
     Private Function Antwoord(ByVal loForm As Form, ByVal lsAntwoord As String) As Boolean
         Dim loInput As Inputb = TryCast(loForm, Inputb)
         If loInput Is Nothing Then Return False
+        mbOKBinnen = loInput.Button1.Bottom <= loInput.ClientSize.Height
         loInput.txtAnswer.Text = lsAntwoord
         Klik(loInput.Button1)
         Return True
