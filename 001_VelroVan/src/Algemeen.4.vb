@@ -29,7 +29,7 @@ Partial Module Algemeen
         ' With no settings file, every global keeps whatever value it had before.
         If Not IO.File.Exists(IniFile1.FileName) Then Exit Sub
         ToLog("ReadIni A")
-        ' Any exception inside this block is swallowed and skips the rest of it. Settings after
+        ' Any exception inside this block is logged and skips the rest of it. Settings after
         ' the failing line keep their previous values, and reading resumes at step E.
         Try
             gsOverruleModusDatabase = IniFile1.GetString("General", "ModusDatabaseOverRule", "0")
@@ -268,6 +268,7 @@ Partial Module Algemeen
             End If
 
         Catch ex As Exception
+            ToLog("ReadIni fout: " & ex.Message)
         End Try
         ' From here on the code is outside the Try, so an exception while reading the file
         ' propagates to the caller.
