@@ -108,9 +108,9 @@ Partial Module Algemeen
             IniFile1.WriteString("TCP/IP", "PPC_Server_IP", gsMyIp)
             '= Delete
             Dim i As Integer
-            ' PPCTIMEOUT doubles as the count here, so keys FTP_port_flex_1 to FTP_port_flex_20
+            ' PPCTIMEOUT doubles as the count here, so keys FTP_port_flex_0 to FTP_port_flex_20
             ' are removed before the rewrite.
-            For i = 1 To PPCTIMEOUT
+            For i = 0 To PPCTIMEOUT
                 IniFile1.INIDelete("TCP/IP", "FTP_port_flex_" & CStr(i))
             Next i
             '= rewite

@@ -98,6 +98,10 @@ Public Class ConfiguratieTests
                      End Sub)
         Assert.Equal("2100,2200", lsPoorten)
         Assert.True(mbOKBinnen, "the input box's OK button lies outside its client area")
+        ' Saved with no flexible port left, none stays in the settings.
+        giNrPoorten = 0
+        WriteIni()
+        Assert.Equal("", New iniFile(IniFile1.FileName).GetString("TCP/IP", "FTP_port_flex_0", ""))
     End Sub
 
     Private mbOKBinnen As Boolean
