@@ -179,8 +179,8 @@ Partial Module Algemeen
             ToLog("  > gsDirResultsAsbest B=" & gsDirResultsAsbest)
             If System.IO.File.Exists(gsDirResultsAsbest & "test.txt") Then
                 ToLog("  > Bestaat!")
+                System.IO.File.Delete(gsDirResultsAsbest & "test.txt")
             End If
-            System.IO.File.Delete(gsDirResultsAsbest & "test.txt")
 
             If lbReturn And Not System.IO.Directory.Exists(gsDirResultsAsbest) Then
                 If Not gbStartFromService Then MessageBox.Show(TEKST(269) & " '" & gsDirResultsAsbest & "' " & TEKST(147), gsSoftwareNaam, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -311,7 +311,7 @@ Partial Module Algemeen
         Dim sReturn As String
         sReturn = VB.Trim(sPath)
         If sReturn <> "" Then
-            Replace(sReturn, "\\", "\", 2, -1, CompareMethod.Text)
+            sReturn = VB.Left(sReturn, 1) & Replace(sReturn, "\\", "\", 2, -1, CompareMethod.Text)
             If VB.Right(sReturn, 1) <> "\" Then sReturn = sReturn & "\"
         End If
 
@@ -367,7 +367,7 @@ Partial Module Algemeen
                 Exit Function
             End If
             lsReturn2 = en.EncryptFile(myKey, lsOutputFile, lsInputFile)
-            Kill(lsOutputFile)
+            If liError = 0 Then Kill(lsOutputFile)
         Else
             ' Decryption leaves the input file unchanged and writes the plain text to the
             ' temporary file, which the caller must pick up.
