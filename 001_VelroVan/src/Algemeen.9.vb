@@ -45,8 +45,10 @@ Partial Module Algemeen
             Correct = True
             Exit Sub
         End If
-        ' The text is cut at the first "0:00:00", e.g. "5-2-1999 0:00:00" becomes "5-2-1999".
-        If InStr(ControleDatum, "0:00:00") > 0 Then
+        ' The text is cut at the first "00:00:00" or else "0:00:00", e.g. "5-2-1999 0:00:00" becomes "5-2-1999".
+        If InStr(ControleDatum, "00:00:00") > 0 Then
+            ControleDatum = Trim(Left(ControleDatum, InStr(ControleDatum, "00:00:00") - 1))
+        ElseIf InStr(ControleDatum, "0:00:00") > 0 Then
             ControleDatum = Trim(Left(ControleDatum, InStr(ControleDatum, "0:00:00") - 1))
         End If
         Correct = True
@@ -389,6 +391,7 @@ OnjuisteDatumInvoer:
         Dim Dag1 As String
         Dim lsDatumTemp As String
         Dim Maand2 As String
+        Dim lsStd As String
         lsDatumTemp = Trim(STRINGIN)
         loc1 = InStr(1, lsDatumTemp, " ")
         ' Only text of exactly three space-separated words is rewritten, taken as day, month,
@@ -459,9 +462,14 @@ OnjuisteDatumInvoer:
                     End Select
 
 
-                    ' The day always comes first in the rewritten text, whatever the machine
-                    ' order.
-                    lsDatumTemp = Dag1 & Seperator & Maand1 & Seperator & Jaar1
+                    ' The day comes first in the rewritten text, unless the machine puts the
+                    ' month before the day.
+                    lsStd = DateValue("Feb 5 99").ToString
+                    If InStr(lsStd, "2") < InStr(lsStd, "5") Then
+                        lsDatumTemp = Maand1 & Seperator & Dag1 & Seperator & Jaar1
+                    Else
+                        lsDatumTemp = Dag1 & Seperator & Maand1 & Seperator & Jaar1
+                    End If
                     STRINGIN = Trim(lsDatumTemp)
 
                 End If
