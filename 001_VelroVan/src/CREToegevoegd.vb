@@ -27,6 +27,8 @@ Public Class CREToegevoegd
                 .EnableRaisingEvents = True
             End With
         Catch ex As Exception
+            ToLog("StartCREToegevoegd: " & ex.Message)
+            If Not gbCommModus And Not gbStartFromService Then MessageBox.Show(ex.Message, gsSoftwareNaam, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
