@@ -71,7 +71,7 @@ Partial Public Class Configuratie
 
         End If
 
-        If gbConfigFromStart Then
+        If gbConfigFromStart AndAlso IERR = 0 Then
 
             'Afsluiten van VelroVan...
             EndApp()

@@ -70,6 +70,28 @@ Public Class ConfiguratieTests
     End Sub
 
     <Fact>
+    Public Sub NoToClosingTheSettingsShownAtStartKeepsThemOpen()
+        Dim lbOpen As Boolean
+        gbConfigFromStart = True
+        Try
+            Instellingen(Sub(f)
+                             ' Mono can let a close right after the dialog appears pass unseen, so it is
+                             ' repeated until the question comes.
+                             Melding = ""
+                             BijDialogen(Sub() WachtTot(Function()
+                                                            f.Close()
+                                                            Return Melding <> ""
+                                                        End Function, 10), Function(d) Beantwoord(d, DialogResult.No))
+                             lbOpen = f.Visible
+                         End Sub)
+        Finally
+            gbConfigFromStart = False
+        End Try
+        Assert.True(lbOpen)
+        Assert.Equal(TEKST(82), Melding)
+    End Sub
+
+    <Fact>
     Public Sub TheDatabaseChoiceSwapsItsRowsAndTheLoginFields()
         Instellingen(Sub(f)
                          f.TabControl1.SelectedTab = f.tabEmail
