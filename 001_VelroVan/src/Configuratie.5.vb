@@ -215,7 +215,7 @@ Partial Public Class Configuratie
             btnWijzigen.Enabled = True
             btnVerwijderen.Enabled = True
         Else
-            btnWijzigen.Enabled = True
+            btnWijzigen.Enabled = False
             btnVerwijderen.Enabled = False
         End If
     End Sub
@@ -339,6 +339,7 @@ Partial Public Class Configuratie
         ' The list and the array share one order: list index i always shows gsInspectorInfo(i +
         ' 1), so element 0 is never shown. Adding appends to both and editing replaces in place,
         ' which keeps that pairing intact.
+        If lstInspecteurs.SelectedIndex = -1 Then Exit Sub
         Dim liNr As Integer = lstInspecteurs.SelectedIndex + 1 '+1 VANWEGE ARRAY VANAF 1
         'INVULLEN FORM MET GEGEVENS
         txtInsp1.Text = gsInspectorInfo(liNr).Name
@@ -381,6 +382,7 @@ Partial Public Class Configuratie
         txtInsp7.Text = ""
         txtInsp8.Text = ""
         txtInsp9.Text = ""
+        txtInsp10.Text = ""
         chkInspecteur1.Checked = True
         chkInspecteur2.Checked = True
         chkInspecteur3.Checked = True
@@ -518,6 +520,7 @@ Partial Public Class Configuratie
                 gsInspectorInfo(giNrInspectorInfo).PocketLRS = "1" : If Not chkInspecteur1.Checked Then gsInspectorInfo(giNrInspectorInfo).PocketLRS = "0"
                 gsInspectorInfo(giNrInspectorInfo).BST = "1" : If Not chkInspecteur2.Checked Then gsInspectorInfo(giNrInspectorInfo).BST = "0"
                 gsInspectorInfo(giNrInspectorInfo).Asbest = "1" : If Not chkInspecteur3.Checked Then gsInspectorInfo(giNrInspectorInfo).Asbest = "0"
+                gsInspectorInfo(giNrInspectorInfo).Password = txtInsp10.Text
                 Dim lsTekst As String = gsInspectorInfo(giNrInspectorInfo).Nickname
                 If gsInspectorInfo(giNrInspectorInfo).Description <> "" Then
                     lsTekst += " (" & gsInspectorInfo(giNrInspectorInfo).Description & ")"

@@ -27,7 +27,7 @@ Public Class ConfiguratieTests
                          f.txtEmailAlgSMTPPort.Text = "2626"
                          f.txtEmailWijzig.Text = "planning@ralvoria.nl;chef@ralvoria.nl"
                          Klik(f.btnInspecteurAdd)
-                         f.txtInsp1.Text = "Kees Klaassen" : f.txtInsp2.Text = "KEES" : f.txtInsp3.Text = "Inspecteur" : f.txtInsp7.Text = "kees@ralvoria.nl"
+                         f.txtInsp1.Text = "Kees Klaassen" : f.txtInsp2.Text = "KEES" : f.txtInsp3.Text = "Inspecteur" : f.txtInsp7.Text = "kees@ralvoria.nl" : f.txtInsp10.Text = "kees1"
                          Klik(f.btnInspecteurSubOK)
                          Klik(f.btnOK)
                      End Sub)
@@ -43,6 +43,7 @@ Public Class ConfiguratieTests
         Assert.Equal(3, giNrInspectorInfo)
         Assert.Equal("KEES", gsInspectorInfo(3).Nickname)
         Assert.Equal("kees@ralvoria.nl", gsInspectorInfo(3).Email)
+        Assert.Equal("kees1", gsInspectorInfo(3).Password)
         ' The dialog shows the saved values when it opens again.
         Dim lsGetoond As String = ""
         Instellingen(Sub(f)
