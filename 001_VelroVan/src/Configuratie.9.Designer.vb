@@ -575,7 +575,7 @@ Partial Class Configuratie
         Me.lblEmailAlg5.Name = "lblEmailAlg5"
         Me.lblEmailAlg5.Size = New System.Drawing.Size(157, 18)
         Me.lblEmailAlg5.TabIndex = 9
-        Me.lblEmailAlg5.Text = "E-mail adres afzender:"
+        Me.lblEmailAlg5.Text = "Naam afzender:"
         Me.lblEmailAlg5.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'txtEmailAlgAfzEmail
@@ -594,7 +594,7 @@ Partial Class Configuratie
         Me.lblEmailAlg4.Name = "lblEmailAlg4"
         Me.lblEmailAlg4.Size = New System.Drawing.Size(157, 18)
         Me.lblEmailAlg4.TabIndex = 7
-        Me.lblEmailAlg4.Text = "Naam afzender:"
+        Me.lblEmailAlg4.Text = "E-mail adres afzender:"
         Me.lblEmailAlg4.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'txtEmailAlgSMTPPort
