@@ -221,6 +221,7 @@ Public Class CredoTekeningen
                 End If
 
                 ' Kijken of de tekening niet al bestaat
+                Dim lbDubbel As Boolean = False
                 If Me.treDrawings.Nodes.Count > 0 Then
                     ' Nodes are added at root level, so FullPath equals the node text, which is
                     ' the stored drawing path.
@@ -230,12 +231,14 @@ Public Class CredoTekeningen
                                                                   System.Windows.Forms.MessageBoxButtons.OK, _
                                                                   System.Windows.Forms.MessageBoxIcon.Information, _
                                                                   System.Windows.Forms.MessageBoxDefaultButton.Button1)
-                            ' Exit Sub ends the whole batch. Later selected files are skipped, and
-                            ' the refresh at 646 is not run for files already appended.
-                            Exit Sub
+                            ' Only this file is skipped. Later selected files are still added, and
+                            ' the list is refreshed after the batch.
+                            lbDubbel = True
+                            Exit For
                         End If
                     Next
                 End If
+                If lbDubbel Then Continue For
 
 
                 ' Het achtergrondbestand dient 3 bestanden te ondersteunen:
@@ -649,10 +652,10 @@ Public Class CredoTekeningen
         frmHoofdmenu.Hide()
         Me.Hide()
 
-        ' Both windows stay hidden until the marker file appears. The loop polls every 200 ms with
-        ' DoEvents, has no timeout and does not look at SF_Running.
+        ' Both windows stay hidden until the marker file appears or the editor process ends. The
+        ' loop polls every 200 ms with DoEvents.
         Do
-            If System.IO.File.Exists(lsBestand3 & "_FINISH") Then
+            If System.IO.File.Exists(lsBestand3 & "_FINISH") OrElse SF_Running.HasExited Then
                 Exit Do
             Else
                 System.Windows.Forms.Application.DoEvents()
@@ -905,11 +908,12 @@ Public Class CredoTekeningen
             data = Clipboard.GetDataObject()
             If data.GetDataPresent(DataFormats.Bitmap) Then
                 Dim pasteimage As Image = CType(data.GetData(DataFormats.Bitmap, True), Image)
-                If lsBestand.EndsWith(".bmp") Then
+                If lsBestand.ToLower.EndsWith(".bmp") Then
                     pasteimage.Save(lsBestand, Imaging.ImageFormat.Bmp)
                 Else
                     pasteimage.Save(lsBestand, Imaging.ImageFormat.Jpeg)
                 End If
+                pasteimage.Dispose()
                 If liLen = 0 Then
                     lbOK = True
 
