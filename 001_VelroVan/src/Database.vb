@@ -219,8 +219,9 @@ lblEnd:
         lsAccessQuery &= " FROM "
 
         lsAccessQuery &= gsDbTabel
-        ' The list is sorted on the first field named in the format, not on the key column.
-        lsAccessQuery &= " ORDER BY " & lsFieldColumnName(1) & " ASC"
+        ' The list is sorted on the first field named in the format, or on the key column when the
+        ' format names no field.
+        lsAccessQuery &= " ORDER BY " & lsFieldColumnName(If(liCnt > 1, 1, 0)) & " ASC"
 
         ToLog("LoadDBItems voer Query uit=" & lsAccessQuery)
 
