@@ -79,6 +79,7 @@ Module Email
         Dim liSoort As Integer = 0
         Dim lsTo As String
         Dim lsNaam As String
+        Dim liVerzonden As Integer = 0
         Do
             liSoort += 1
             lsTo = GetField(lsTemp, liSoort)
@@ -126,12 +127,20 @@ Module Email
                     ' been sent their message, later ones are not tried, and nothing is recorded
                     ' in the database.
                     loSMTP.Send(loMail)
+                    liVerzonden += 1
                 Catch ex As Exception
                     ToLog("Sendmail: fout bij verzenden=" & ex.Message)
                     Return "5" & ex.Message
+                Finally
+                    loMail.Dispose()
+                    loSMTP.Dispose()
                 End Try
             End If
         Loop
+        If liVerzonden = 0 Then
+            ToLog("SendMail: Geen enkel AAN adres is correct, niets te versturen")
+            Return "2"
+        End If
         ToLog("SendMail: e-mail correct verzonden")
         ' One row is stored per call, holding the full recipient and name lists rather than one
         ' row per recipient. Type "1" selects SQL Server; any other value selects the Access file.
@@ -178,6 +187,10 @@ Module Email
                         adaptercmd.Fill(ds)
                     Catch ex As Exception
                         ToLog("Sendmail: Fout bij toevoegen regel aan opslaan E-mail=" & ex.Message)
+                        ds.Dispose()
+                        conn.Close()
+                        conn.Dispose()
+                        adaptercmd.Dispose()
                         Return "7" & ex.Message
                     End Try
                     ds.Dispose()
@@ -236,10 +249,16 @@ Module Email
                         adaptercmd.Fill(ds)
                     Catch ex As Exception
                         ToLog("Sendmail: Fout bij toevoegen regel aan opslaan E-mail=" & ex.Message)
+                        ds.Dispose()
+                        conn.Close()
+                        conn.Dispose()
+                        ocmd.Dispose()
+                        adaptercmd.Dispose()
                         Return "7" & ex.Message
                     End Try
                     ds.Dispose()
                     conn.Close()
+                    conn.Dispose()
                     ocmd.Dispose()
                     adaptercmd.Dispose()
                 End SyncLock
@@ -282,7 +301,7 @@ Slot:
 
     End Function
     Public Function IsValidEmail(ByVal email As String) As Boolean
-        Dim Pattern As String = "^[-a-zA-Z0-9][-.a-zA-Z0-9]*@[-.a-zA-Z0-9]+(\.[-.a-zA-Z0-9]+)*\.(com|edu|info|gov|int|mil|net|org|biz|name|museum|coop|aero|pro|tv|[a-zA-Z]{2})$"
+        Dim Pattern As String = "^[-+_a-zA-Z0-9][-+_.a-zA-Z0-9]*@[-.a-zA-Z0-9]+(\.[-.a-zA-Z0-9]+)*\.(com|edu|info|gov|int|mil|net|org|biz|name|museum|coop|aero|pro|tv|[a-zA-Z]{2,})$"
         Dim Validator As New System.Text.RegularExpressions.Regex(Pattern, System.Text.RegularExpressions.RegexOptions.IgnorePatternWhitespace)
 
         IsValidEmail = False

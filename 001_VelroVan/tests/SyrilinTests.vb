@@ -39,7 +39,7 @@ Public Class SyrilinTests
             Assert.True(File.Exists(Path.Combine(Root, "Syrilin", "Backup", "A1.XML")))
             Assert.True(File.Exists(Path.Combine(Root, "Syrilin", "Backup", "A1", "foto.jpg")))
             Assert.Equal({"B1.xml_BackupAfterError"}, Directory.GetFileSystemEntries(lsImport).Select(Function(f) Path.GetFileName(f)))
-            Assert.Equal(2, loSmtp.Berichten.Count)
+            Assert.Equal(4, loSmtp.Berichten.Count)
             Assert.Contains(loSmtp.Berichten, Function(m) m.Contains("Fout tijdens automatische import XML bestand uit Syrilin") And m.Contains("<asbest@ralvoria.nl>"))
             Assert.Contains(loSmtp.Berichten, Function(m) m.Contains("Belangrijke melding uit RALVORIA Server!") And m.Contains("KEES"))
         End Using
