@@ -142,6 +142,10 @@ Public Class EmailVerzonden
                     Sqldata.Fill(Ds)
                 Catch ex As Exception
                     ' On failure the entry stays in both lists.
+                    Ds.Dispose()
+                    Dbcon.Close()
+                    Dbcon.Dispose()
+                    Sqldata.Dispose()
                     Exit Sub
                 End Try
                 Ds.Dispose()
@@ -184,6 +188,10 @@ Public Class EmailVerzonden
                     Selcommand.Parameters.AddWithValue("@ID", CDbl(lsID))
                     Adp.Fill(Ds)
                 Catch ex As Exception
+                    Ds.Dispose()
+                    dbConnection.Close()
+                    Selcommand.Dispose()
+                    Adp.Dispose()
                     Exit Sub
                 End Try
                 Ds.Dispose()
