@@ -170,8 +170,8 @@ Partial Public Class Hoofdmenu
                     ToLog("Leesfout: MaakHistorischeWaarden SQL Server Database " & gsExportDBLRSManagerSQLServer & " niet te verbinden!")
                     'Status bijwerken
                     frmHoofdmenu.StatusText(TEKST(1807), False, True)
-                    ' The connection is still open at this exit, and the function result stays
-                    ' True.
+                    oConnectEmailSQL.Close()
+                    ' The function result stays True at this exit.
                     Exit Function
                 End Try
                 ToLog("Database geopend. Aantal records=" & oDSEmailSQL.Tables(0).Rows.Count)
@@ -250,6 +250,7 @@ Partial Public Class Hoofdmenu
                     ToLog("Leesfout: MaakHistorischeWaarden Database " & gsDirExportDBLRSManager & " niet te verbinden!")
                     'Status bijwerken
                     frmHoofdmenu.StatusText(TEKST(1807), False, True)
+                    oConnection.Close()
                     Exit Function
                 End Try
                 ToLog("Database geopend. Aantal records=" & oDS.Tables(0).Rows.Count)
@@ -701,6 +702,7 @@ Partial Public Class Hoofdmenu
         'Encrypteer bestand *********************************************************
         If DeEncryptFile(lsMapToCopy & lsFileNoExt & ".ISH", "ENCRYPT") = "1" Then
             ToLog("Encryptie fout verlopen!")
+            System.IO.File.Delete(lsMapToCopy & lsFileNoExt & ".ISH")
             Exit Sub
         End If
 
