@@ -169,7 +169,7 @@ ErrorOpenFile:
     End Sub
 
     Private Sub ListBoxProgress_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBoxProgress.SelectedIndexChanged
-        If ListBoxProgress.Items.Count = 1000 Then ListBoxProgress.Items.Remove(1000)
+        If ListBoxProgress.Items.Count = 1000 Then ListBoxProgress.Items.RemoveAt(ListBoxProgress.Items.Count - 1)
     End Sub
 
     ''' <summary>
@@ -511,6 +511,7 @@ ErrorOpenFile:
         Dim liX, liY, liHistoryTabIndex As Integer
         Dim liHistoryIndex As Integer = -1
         Dim liResult As Integer
+        Dim lsCopyError As String = ""
 
         If ListBoxBSTBestanden.SelectedIndex = -1 Then
             MessageBox.Show(TEKST(220), gsSoftwareNaam, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -543,8 +544,13 @@ ErrorOpenFile:
             lsFileBST = Trim(ListBoxBSTBestanden.Items(ListBoxBSTBestanden.SelectedIndices(liX - 1)).ToString)
             ' From here on, any error in the loop, including in the history steps, sets liResult
             ' to 1 and execution resumes at the next statement.
+            liResult = 0
             On Error GoTo errorXCopy
             File.Copy(gsDirDataBST & lsFileBST, lsDirDestination & lsFileBST, True)
+            If liResult = 1 Then
+                MessageBox.Show(lsFileBST & ": " & lsCopyError, gsSoftwareNaam, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Continue For
+            End If
 
             'Add event to history
             For liY = 1 To giNrInspectorInfo
@@ -615,6 +621,7 @@ ErrorOpenFile:
         Exit Sub
 errorXCopy:
         liResult = 1
+        lsCopyError = Err.Description
         Resume Next
     End Sub
 
