@@ -7,6 +7,7 @@ Partial Public Class Hoofdmenu
 
         Dim lsTemp As String, lfCnt As Integer, lsAsbestInspector As String, lsFileAsbest As String, lsFilePathAsbest As String
         Dim liResultChangeColor As Integer, liCnt As Integer, liCnt2 As Integer
+        Dim lbFout As Boolean
 
         If ListBoxAsbestBestanden.SelectedIndex = -1 Then
             MessageBox.Show(TEKST(222), gsSoftwareNaam, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -41,6 +42,7 @@ Partial Public Class Hoofdmenu
             lsFileAsbest = lsFileAsbest.Substring(lsFileAsbest.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             ' From here on, any error continues at the next statement, so one failing copy does
             ' not stop the other files or selections.
+            lbFout = False
             On Error GoTo ERROR_ARABAS
             ' The temp file has one fixed name and is deleted first, because FileMode.CreateNew
             ' below fails when the file already exists.
@@ -51,7 +53,7 @@ Partial Public Class Hoofdmenu
             Dim lsReadTemp As String = srcFile.ReadToEnd()
             Dim liaReadTemp() As String = Split(lsReadTemp, vbCrLf)
             srcFile.Close()
-            If liaReadTemp.Length > 0 Then
+            If liaReadTemp.Length > 0 AndAlso Not lbFout Then
 
                 ' write the file names
                 Dim fs1 As New FileStream(lsFileTemp, FileMode.CreateNew, FileAccess.Write)
@@ -77,7 +79,7 @@ Partial Public Class Hoofdmenu
                 fs1.Close()
 
                 ' copy file naar info dir  
-                If File.Exists(lsFileTemp) Then
+                If File.Exists(lsFileTemp) AndAlso Not lbFout Then
                     ' This overwrites any earlier copy in the inspector's outbox.
                     File.Copy(lsFileTemp, lsDirData & lsFileAsbest, True)
                     File.Delete(lsFileTemp)
@@ -85,7 +87,7 @@ Partial Public Class Hoofdmenu
                     ' The inspector list is 1-based and matched on nickname, and only the first
                     ' match is used.
                     For liNrInspectorInfo = 1 To giNrInspectorInfo
-                        If gsInspectorInfo(liNrInspectorInfo).Nickname = lsAsbestInspector Then
+                        If gsInspectorInfo(liNrInspectorInfo).Nickname = lsAsbestInspector AndAlso Not lbFout Then
                             Dim lsRegelInspectorName As String = Strings.Mid(lsFileAsbest, 1, InStrRev(lsFileAsbest, ".") - 1)
                             Dim liTabNr As Int32 = gsInspectorInfo(liNrInspectorInfo).Tab
                             Dim lTabTemp As New TabPage
@@ -193,6 +195,7 @@ Partial Public Class Hoofdmenu
         Exit Sub
 
 ERROR_ARABAS:
+        lbFout = True
         Resume Next
     End Sub
 
