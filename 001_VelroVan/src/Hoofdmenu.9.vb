@@ -57,6 +57,9 @@ Partial Public Class Hoofdmenu
         Next
 
         lsResultUit = ""
+        ' The lift selection is copied once here, so every pass works on the same lifts.
+        Dim liGeselecteerd(ListBoxLiften.SelectedIndices.Count - 1) As Integer
+        ListBoxLiften.SelectedIndices.CopyTo(liGeselecteerd, 0)
 
         ' Database and Credo modes loop over every selected lift, except TUVPLAN, which handles
         ' the one lift given by liLiftIndex.
@@ -78,8 +81,8 @@ Partial Public Class Hoofdmenu
                 If lsModus = "TUVPLAN" Then
                     lsNameFile = DbGetInfo(lsModus, liLiftIndex, gsBestandsnaamOpmaak, OutputOption.ForFileName, lsInspectieRonde)
                 Else
-                    ' SelectedIndices is zero-based while the loop counts from 1.
-                    lsNameFile = DbGetInfo("", ListBoxLiften.SelectedIndices(lisearch - 1), gsBestandsnaamOpmaak, OutputOption.ForFileName, "")
+                    ' The copied selection is zero-based while the loop counts from 1.
+                    lsNameFile = DbGetInfo("", liGeselecteerd(lisearch - 1), gsBestandsnaamOpmaak, OutputOption.ForFileName, "")
                 End If
                 System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
                 Application.DoEvents()
@@ -127,7 +130,7 @@ Partial Public Class Hoofdmenu
             Else
                 If gsModusCredo = "1" Then
                     'Get filename BASIS met database lift info.
-                    lsNameFile = VirtualList.Items(ListBoxLiften.SelectedIndices(lisearch - 1)).ToString
+                    lsNameFile = VirtualList.Items(liGeselecteerd(lisearch - 1)).ToString
                     ' Keeps only the file name without folder and extension: "D:\in\LIFT01.X"
                     ' becomes "LIFT01". The name must contain a dot, because Substring(0, -1)
                     ' throws.
@@ -178,7 +181,7 @@ Partial Public Class Hoofdmenu
             If gsModusDatabase = "1" And lsModus <> "TUVPLAN" And gsVraagOrdernummer = "1" Then
 
                 Dim lsFile As String
-                lsFile = VirtualList.Items(ListBoxLiften.SelectedIndices(lisearch - 1))
+                lsFile = VirtualList.Items(liGeselecteerd(lisearch - 1))
                 lsOrdernummer = VraagOrdernummer(lsNameISD, lsFile)
 
             End If
@@ -206,7 +209,7 @@ Partial Public Class Hoofdmenu
 
                 'Kopieer Credo.ISP, Credo.CRE, Credo.CRI
                 If gsModusCredo = "1" Then
-                    lsTargetFilename = VirtualList.Items(ListBoxLiften.SelectedIndices(lisearch - 1)).ToString
+                    lsTargetFilename = VirtualList.Items(liGeselecteerd(lisearch - 1)).ToString
                     If System.IO.File.Exists(lsTargetFilename) Then
                         If System.IO.File.Exists(lsPocketLRSSource & lsNameISD & ".CRE") Then
                             System.IO.File.SetAttributes(lsPocketLRSSource & lsNameISD & ".CRE", IO.FileAttributes.Normal)
@@ -219,7 +222,7 @@ Partial Public Class Hoofdmenu
 
 
                     'Kopieer tekeningen en hotspot bestanden
-                    lsTargetFilename = VirtualList.Items(ListBoxLiften.SelectedIndices(lisearch - 1)).ToString
+                    lsTargetFilename = VirtualList.Items(liGeselecteerd(lisearch - 1)).ToString
                     ' The CRI file sits next to the selected file with the same name. This needs a
                     ' dot in the path for the same reason as above.
                     lsTargetFilename = lsTargetFilename.Substring(0, lsTargetFilename.LastIndexOf(".")) & ".CRI"
@@ -338,14 +341,14 @@ Partial Public Class Hoofdmenu
                                                         For liTels2 As Integer = 1 To 4
                                                             Dim lsValue As Double = -99999
                                                             On Error Resume Next
-                                                            ' Element n keeps its four values at indices 20n to
-                                                            ' 20n+3. Example: factor 0.5, element 1, index 20
+                                                            ' Element n keeps its four values at indices 5n+10 to
+                                                            ' 5n+13. Example: factor 0.5, element 1, index 15
                                                             ' holding 300 becomes "150". A value that does not
                                                             ' parse is written back as -99999 times the factor,
                                                             ' rounded.
-                                                            lsValue = CDbl(strHotlines(20 * liTels1 + (liTels2 - 1)))
+                                                            lsValue = CDbl(strHotlines(5 * liTels1 + 10 + (liTels2 - 1)))
                                                             On Error GoTo 0
-                                                            strHotlines(20 * liTels1 + (liTels2 - 1)) = Math.Round(lsValue * liPercBestand, 0).ToString
+                                                            strHotlines(5 * liTels1 + 10 + (liTels2 - 1)) = Math.Round(lsValue * liPercBestand, 0).ToString
                                                         Next
                                                     Next
 
@@ -391,7 +394,7 @@ Partial Public Class Hoofdmenu
                         If gsModusCredo = "1" Then
                             lsOrderNr = ""
                             lsFullQuestion = ""
-                            lsTargetFilename = VirtualList.Items(ListBoxLiften.SelectedIndices(lisearch - 1)).ToString
+                            lsTargetFilename = VirtualList.Items(liGeselecteerd(lisearch - 1)).ToString
                             liResult = 0
                             On Error GoTo RaiseErr
                             Dim reader As New StreamReader(lsTargetFilename)
@@ -409,7 +412,7 @@ Partial Public Class Hoofdmenu
 
                             lsOrdernummer = ""
                         Else
-                            lsOrderNr = VirtualList.Items(ListBoxLiften.SelectedIndices(lisearch - 1))
+                            lsOrderNr = VirtualList.Items(liGeselecteerd(lisearch - 1))
                         End If
                     End If
 
@@ -427,7 +430,7 @@ Partial Public Class Hoofdmenu
                         If lsIdFound <> "1" Then
                             'Verwijder AAI definite
                             System.IO.File.Delete(lsDestin)
-                            If InStr(lsInspectierondeGeenronde.ToLower, ("|" & lsNameBasis & ".ISP|").ToLower) = 0 Then
+                            If InStr(lsInspectierondeGeenronde.ToLower, ("|AAI:" & lsNameBasis & ".ISP|").ToLower) = 0 Then
                                 If lsInspectierondeGeenronde = "" Then
                                     lsInspectierondeGeenronde = lsInspectierondeGeenronde & "|"
                                 End If
@@ -555,7 +558,7 @@ Partial Public Class Hoofdmenu
                         If lsModus = "TUVPLAN" Then
                             lsNameFile = DbGetInfo("TUVPLAN", liLiftIndex, lsOpmaakField, OutputOption.ForISD, lsInspectieRonde)
                         Else
-                            lsNameFile = DbGetInfo("", ListBoxLiften.SelectedIndices(lisearch - 1), lsOpmaakField, OutputOption.ForISD, "")
+                            lsNameFile = DbGetInfo("", liGeselecteerd(lisearch - 1), lsOpmaakField, OutputOption.ForISD, "")
                         End If
 
                         ' Each field is written as three lines: key, value, "#####".
