@@ -19,6 +19,7 @@ Public Class InvoerOpmaak
         frmConfig.HelpTextKop = TEKST(101)
         frmConfig.HelpTextBody = TEKST(102)
         Hlp.ShowDialog()
+        Hlp.Dispose()
 
     End Sub
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
