@@ -61,9 +61,10 @@ Public Class PPC
                     'check of de listener geopend kan worden op dit adres
                     liErr = 0
                     On Error GoTo ERRHAND
-                    ' Only construction is tried here; the socket binds in Start, so an address in
-                    ' use fails there instead.
+                    ' The listener is started here so an address that cannot be bound is skipped;
+                    ' the later Start does nothing for a listener that is already active.
                     Listener = New TcpListener(IPAddress.Parse(lsip), gsPPCPort)
+                    Listener.Start()
                     On Error GoTo 0
                     If liErr = 0 Then
                         'juiste gevonden, neem deze en lees verder
@@ -110,8 +111,8 @@ ERRHAND:
     End Sub
 
     ''' <summary>
-    ''' Runs on a pool thread per connection and re-issues the accept to keep listening. Any
-    ''' exception, such as the one after EndPPC stops the listener, is swallowed and ends the chain.
+    ''' Runs on a pool thread per connection and re-issues the accept to keep listening. Once
+    ''' EndPPC has stopped the listener, the exception is swallowed and the chain ends.
     ''' </summary>
     Public Sub AcceptPPC(ByVal ar As IAsyncResult)
 
@@ -123,6 +124,12 @@ ERRHAND:
 
             ToLog("Verzoek ontvangen door Listener! IP=" & s)
 
+        Catch ex As ObjectDisposedException
+            Exit Sub
+        Catch
+        End Try
+
+        Try
             Listener.BeginAcceptTcpClient(New AsyncCallback(AddressOf AcceptPPC), Listener)
         Catch
         End Try
