@@ -38,8 +38,8 @@ Public Class Splash
             ListBoxProgress.Update()
 
             Algemeen.ToLog("Splash Screen:" + [text])
+            Me.ListBoxProgress.Visible = True
         End If
-        Me.ListBoxProgress.Visible = True
     End Sub
     ''' <summary>
     ''' Fires every 3000 ms and waits until gbFinishTimer is True. The timer is switched off before
