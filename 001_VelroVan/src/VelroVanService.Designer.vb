@@ -296,9 +296,10 @@ L0:
                 ToLog("NewClientTimerTemp glLastIPTime: " & glLastIPTime(liActiveIpArray).ToString)
                 ToLog("NewClientTimerTemp llTest - glLastIPTime: " & (llTest - glLastIPTime(liActiveIpArray)).ToString)
 
-                If llTest - glLastIPTime(liActiveIpArray) < 5 Then
+                If ((llTest - glLastIPTime(liActiveIpArray)) + 1440) Mod 1440 < 5 Then
                     ToLog("NewClientTimerTemp: is al actief dus OVERSLAAN!!!!!!!!!!!!!")
                     lbOK = False
+                    objPPC.NewClient.Close()
                     objPPC.NewClient = Nothing
                 End If
             End If
@@ -378,12 +379,12 @@ L0:
 
         End Try
         If lsLogOSVersion <> "" Then
-            lsLogging = lsLogging & "LOG_OSVersion=" & lsLogOSVersion & "&"
+            lsLogging = lsLogging & "LOG_OSVersion=" & Uri.EscapeDataString(lsLogOSVersion) & "&"
         End If
         lsLogging = lsLogging & "LOG_Serial=" & gsSerialNumber & "&"
         lsLogging = lsLogging & "LOG_Type=" & lsLogType & "&"
         lsLogging = lsLogging & "LOG_Severity=" & lsLogSeverity & "&"
-        lsLogging = lsLogging & "LOG_Company=" & gsCompany & "&"
+        lsLogging = lsLogging & "LOG_Company=" & Uri.EscapeDataString(If(gsCompany, "")) & "&"
         lsLogging = lsLogging & "LOG_BEDRID=" & gsCompanyRALVORIABedrijfID & "&"
         lsLogComputer = ""
         Try
@@ -413,6 +414,7 @@ L0:
             For i = 1 To 10
                 Threading.Thread.Sleep(50)
             Next
+            wbControl.Dispose()
             wbControl = Nothing
         Catch ex As Exception
             ToLog("Verzenden pagina niet gelukt: " & ex.Message.ToString)
@@ -528,7 +530,7 @@ L0:
                     If lsMailInspecteurDir <> "" Then
 
                         Dim lIniFileInspecteurs As New iniFile(getIniFileNameInspectors)
-                        If Not System.IO.File.Exists(lIniFileInspecteurs.FileName) Then Exit Sub
+                        If Not System.IO.File.Exists(lIniFileInspecteurs.FileName) Then Exit Try
                         Dim lbOK As Boolean = False
                         Try
                             Dim liInspecteurX As Integer
