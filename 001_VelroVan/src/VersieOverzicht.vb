@@ -69,7 +69,7 @@ Public Class VersieOverzicht
         Dim liHmargin As Integer
         Dim liVmargin As Integer
         Dim pageWidth As Integer, pageHeight As Integer
-        Dim tekst As String
+        Dim lsTekst As String
         Dim pagestr As String
         Dim fontplain As Font
         Dim pen As Pen
@@ -87,35 +87,37 @@ Public Class VersieOverzicht
 
         'titel
         liHoffset = 20
-        tekst = TEKST(1847)
+        lsTekst = TEKST(1847)
         fontplain = New Font("Arial", 14, FontStyle.Bold)
-        e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 0, liHoffset)
+        e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 0, liHoffset)
 
         'datum
         liHoffset = liHoffset + 15 + 10
-        tekst = TEKST(1852) & " " & System.DateTime.Now.Date
+        lsTekst = TEKST(1852) & " " & System.DateTime.Now.Date
+        fontplain.Dispose()
         fontplain = New Font("Arial", 10, FontStyle.Regular)
-        e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 0, liHoffset)
+        e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 0, liHoffset)
 
         'lijn
         liHoffset = liHoffset + 15 + 10
         ' Put the line in the middle of a 15-unit gap. For example, the title is at 20, the date
         ' at 45, the line at about 77.5 and the column headers at 85.
         liHoffset = liHoffset + (15 / 2)
-        pen = New Pen(Color.Black, 1)
+        pen = Pens.Black
         e.Graphics.DrawLine(pen, 0, CInt(liHoffset), pageWidth, CInt(liHoffset))
         liHoffset = liHoffset + (15 / 2)
 
         'kolomtitels
+        fontplain.Dispose()
         fontplain = New Font("Arial", 10, FontStyle.Bold)
-        tekst = TEKST(1849)
-        e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 0, liHoffset)
+        lsTekst = TEKST(1849)
+        e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 0, liHoffset)
 
-        tekst = TEKST(1850)
-        e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 250, liHoffset)
+        lsTekst = TEKST(1850)
+        e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 250, liHoffset)
 
-        tekst = TEKST(1851)
-        e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 350, liHoffset)
+        lsTekst = TEKST(1851)
+        e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 350, liHoffset)
 
         'lijn
         liHoffset = liHoffset + 15
@@ -126,6 +128,7 @@ Public Class VersieOverzicht
         liHoffset = liHoffset - (15 / 2)
 
 
+        fontplain.Dispose()
         fontplain = New Font("Arial", 10, FontStyle.Regular)
 
         For ii As Integer = liFrom + 1 To DataGridView1.RowCount
@@ -135,21 +138,21 @@ Public Class VersieOverzicht
             'lijntje
             liHoffset = liHoffset + 15
 
-            tekst = DataGridView1.Rows(ii - 1).Cells(0).Value
-            e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 0, liHoffset)
+            lsTekst = DataGridView1.Rows(ii - 1).Cells(0).Value
+            e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 0, liHoffset)
 
-            tekst = DataGridView1.Rows(ii - 1).Cells(1).Value
-            e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 250, liHoffset)
+            lsTekst = DataGridView1.Rows(ii - 1).Cells(1).Value
+            e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 250, liHoffset)
 
-            tekst = DataGridView1.Rows(ii - 1).Cells(2).Value
-            e.Graphics.DrawString(tekst, fontplain, Brushes.Black, 350, liHoffset)
+            lsTekst = DataGridView1.Rows(ii - 1).Cells(2).Value
+            e.Graphics.DrawString(lsTekst, fontplain, Brushes.Black, 350, liHoffset)
 
             ' A grey separator goes only between rows, never under the last one; the closing black
             ' line follows the loop instead.
             If ii < DataGridView1.RowCount Then
                 liHoffset = liHoffset + 15
                 liHoffset = liHoffset + (15 / 2)
-                pen = New Pen(System.Drawing.Color.Gray, 1)
+                pen = Pens.Gray
                 e.Graphics.DrawLine(pen, 0, CInt(liHoffset), pageWidth, CInt(liHoffset))
                 liHoffset = liHoffset - (15 / 2)
             End If
@@ -160,6 +163,7 @@ Public Class VersieOverzicht
             If liHoffset > e.PageSettings.PrintableArea.Bottom - 100 Then
                 e.Graphics.DrawString(pagestr, fontplain, Brushes.Black, e.PageSettings.PrintableArea.Width / 2, e.PageSettings.PrintableArea.Bottom - 50)
                 e.HasMorePages = True
+                fontplain.Dispose()
                 Exit Sub
             End If
 
@@ -168,10 +172,11 @@ Public Class VersieOverzicht
         'lijn
         liHoffset = liHoffset + 15
         liHoffset = liHoffset + (15 / 2)
-        pen = New Pen(Color.Black, 1)
+        pen = Pens.Black
         e.Graphics.DrawLine(pen, 0, CInt(liHoffset), pageWidth, CInt(liHoffset))
 
         e.Graphics.DrawString(pagestr, fontplain, Brushes.Black, e.PageSettings.PrintableArea.Width / 2, e.PageSettings.PrintableArea.Bottom - 50)
+        fontplain.Dispose()
 
     End Sub
 

@@ -49,11 +49,24 @@ Public Class VenstersTests
     <Fact>
     Public Sub VersionsComeFromWhatTheHandheldConnectionsWrote()
         File.WriteAllText(gsDirConfig & "VersionPocketLRS.ini", "[JAN]" & vbCrLf & "Version=3.2" & vbCrLf & "Date=01-12-2026 12:00" & vbCrLf)
-        Dim lsRijen As New List(Of String)
+        Dim lsRijen As New List(Of String), liPaginas As Integer
         InVenster(Of VersieOverzicht)(Sub() frmHoofdmenu.OverzichtVersiesEnCommunicatieToolStripMenuItem.PerformClick(),
-            Sub(f) lsRijen.AddRange(f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value)))))
+            Sub(f)
+                lsRijen.AddRange(f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))))
+                ' Printed to a preview, on the printer the print dialog offers.
+                Dim loDocument As Printing.PrintDocument = GetType(VersieOverzicht).GetField("_docToPrint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                loDocument.PrintController = New Printing.PreviewPrintController
+                BijDialogen(Sub() Klik(f.btnPrint),
+                    Function(d)
+                        If d.GetType.Name <> "DialogForm" Then Return False
+                        d.DialogResult = DialogResult.OK
+                        Return True
+                    End Function)
+                liPaginas = DirectCast(loDocument.PrintController, Printing.PreviewPrintController).GetPreviewPageInfo.Length
+            End Sub)
         Assert.Contains("JAN|3.2|01-12-2026 12:00", lsRijen)
         Assert.Contains("PIET||", lsRijen)
+        Assert.NotEqual(0, liPaginas)
     End Sub
 
     <Fact>
