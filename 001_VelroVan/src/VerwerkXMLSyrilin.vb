@@ -58,18 +58,18 @@ Public Class VerwerkXMLSyrilin
                 If lsErrMsg = "" Then lsErrMsg = "Onbekend"
                 'Email maken. Eerst foutenlog verplaatsen zodat die niet nog een keer aan de lijst van te verwerken bestanden wordt toegevoegd.
 
+                ' Cutting three characters assumes a three-letter extension: "C:\in\a.xml" becomes
+                ' "C:\in\a.xml_BackupAfterError". Any old copy is deleted first because File.Move
+                ' fails when the target exists.
+                If IO.File.Exists(lsFile.Substring(0, lsFile.Length - 3) & "xml_BackupAfterError") Then IO.File.Delete(lsFile.Substring(0, lsFile.Length - 3) & "xml_BackupAfterError")
+                IO.File.Move(lsFile, lsFile.Substring(0, lsFile.Length - 3) & "xml_BackupAfterError")
+
                 If Not gbCommModus And Not gbStartFromService Then
                     MessageBox.Show("Het volgende XML importbestand uit Syrilin kan niet goed geimporteerd worden omdat er " &
                                     "fouten zijn in de data." & vbCrLf & vbCrLf &
                                     "Betreft bestand: '" & lsFile & "'" & vbCrLf &
                                     "Foutmelding: " & lsErrMsg, gsSoftwareNaam, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
-
-                ' Cutting three characters assumes a three-letter extension: "C:\in\a.xml" becomes
-                ' "C:\in\a.xml_BackupAfterError". Any old copy is deleted first because File.Move
-                ' fails when the target exists.
-                If IO.File.Exists(lsFile.Substring(0, lsFile.Length - 3) & "xml_BackupAfterError") Then IO.File.Delete(lsFile.Substring(0, lsFile.Length - 3) & "xml_BackupAfterError")
-                IO.File.Move(lsFile, lsFile.Substring(0, lsFile.Length - 3) & "xml_BackupAfterError")
 
                 'Email
                 Dim lsMsg As String = "Er is een fout opgetreden tijdens het verwerken van een import XML bestand van Syrilin!" & vbCrLf & vbCrLf
