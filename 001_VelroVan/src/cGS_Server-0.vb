@@ -69,9 +69,10 @@ Public Class RALVORIAConverter
         If llMaxMb = Nothing Then
             llMaxMb = 20
         End If
-        ' MaxMb is rescaled in place into a pixel budget that is later compared with width times
+        ' MaxMb is rescaled into a local pixel budget that is later compared with width times
         ' height; 20 becomes 20 * 1000000 / 8 = 2,500,000 pixels.
-        If llMaxMb > 0 Then llMaxMb = llMaxMb * 1000000 / 8
+        Dim llMaxPix As Integer = llMaxMb
+        If llMaxMb > 0 Then llMaxPix = llMaxMb * 1000000 / 8
         Select Case lsModus.ToUpper
             Case "CONV"
                 If lsFileUit <> "" And lsFileIn <> "" Then
@@ -83,6 +84,8 @@ Public Class RALVORIAConverter
                         On Error Resume Next
                         lpic.Image = New Bitmap(lsFileIn)
                         lpic.Image.Save(lsFileUit, System.Drawing.Imaging.ImageFormat.Wmf)
+                        lpic.Image.Dispose()
+                        lpic.Dispose()
                         On Error GoTo 0
                         Exit Sub
                     End If
@@ -103,7 +106,7 @@ Public Class RALVORIAConverter
                         Dim lblnFoute As Boolean = False
                         If File.Exists(lsFileUit) = True Then File.Delete(lsFileUit)
                         Dim llSize As Long = liImageNewSize * liImageNewHeight
-                        If llSize > llMaxMb Then
+                        If llSize > llMaxPix Then
                             ' Each pass shrinks both sides by 1% until the pixel count drops below
                             ' the budget, and ldCorrectie records the same factor, e.g. 1.0
                             ' becomes 0.99 ^ n after n passes.
@@ -112,7 +115,7 @@ Public Class RALVORIAConverter
                                 liImageNewSize = liImageNewSize * 0.99
                                 liImageNewHeight = liImageNewHeight * 0.99
                                 ldCorrectie *= 0.99
-                                If (liImageNewSize * liImageNewHeight) < llMaxMb Then Exit Do
+                                If (liImageNewSize * liImageNewHeight) < llMaxPix Then Exit Do
                             Loop
                         End If
                         Do Until 1 = 0
@@ -121,7 +124,11 @@ Public Class RALVORIAConverter
                             If lsModus.ToUpper = "CONVBMP" Then newBmp.Save(lsFileUit, System.Drawing.Imaging.ImageFormat.Bmp) Else newBmp.Save(lsFileUit, System.Drawing.Imaging.ImageFormat.Jpeg)
                             ' A MaxSize below 10 means no file-size limit, so the first save is
                             ' final.
-                            If liMaxSize < 10 Then Exit Do
+                            If liMaxSize < 10 Then
+                                lpic.Dispose()
+                                newBmp.Dispose()
+                                Exit Do
+                            End If
                             Dim f As New FileInfo(lsFileUit)
                             ' The length is divided by 1000, so MaxSize is in kilobytes of 1000
                             ' bytes; 250,000 bytes gives 250.
@@ -131,6 +138,7 @@ Public Class RALVORIAConverter
                                 newBmp.Dispose()
                                 Exit Do
                             End If
+                            newBmp.Dispose()
                             ' Each retry scales both sides by 0.9, which cuts the pixel area by
                             ' about 19%, and ldCorrectie follows the side factor.
                             liImageNewSize = liImageNewSize * 0.9
