@@ -99,7 +99,7 @@ Public Class CredoTekeningen
             'Lees de informatie uit het bestand
             Dim sr As New System.IO.StreamReader(lsBestand)
             ' Splitting an empty file yields one empty element, so the length check always passes.
-            ' Blank lines, including the one after the final newline, are skipped at 380.
+            ' Blank lines, including the one after the final newline, are skipped in the loop below.
             Dim Record() As String = Split(sr.ReadToEnd, vbNewLine)
             sr.Close()
             If Record.Length > 0 Then
@@ -121,7 +121,7 @@ Public Class CredoTekeningen
                                 ' characters, plus "_#CRE#_", the data file name and ".Hot". For
                                 ' example "C:\t\plan.jpg" with "pomp" gives
                                 ' "C:\t\plan_#CRE#_pomp.Hot". The same four-character cut is used
-                                ' at 425, 518, 734, 766, 797 and 880, so all of them derive the
+                                ' wherever this window builds a hotspot name, so all of them derive the
                                 ' same file. Mixed ".Hot"/".HOT" casing only matches because
                                 ' Windows file names are case-insensitive.
                                 lsString2 = lsString.Substring(0, lsString.Length - 4)
@@ -269,7 +269,7 @@ Public Class CredoTekeningen
                 lbFound = False
                 lsFound = ""
 
-                ' When lbFound ends False here, lsBestand3 does not exist, so the copy at 602
+                ' When lbFound ends False here, lsBestand3 does not exist, so the copy further down
                 ' cannot collide with it.
                 If System.IO.File.Exists(lsBestand3) Then
                     lsFound = lsBestand.Substring(0, lsBestand.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & lsBestand2 & "_#CRE#_" & CredoFilenaam & ".HOT"
