@@ -95,7 +95,7 @@ Partial Module Algemeen
         ' voer controles uit op gehele string
         ' Vervang indien aangegeven januar, marc etc. door het nr van de maand
         lsDatum2 = ControleDatum
-        VervangDatumTekst(lsDatum2, lsStdDatumTekst)
+        VervangDatumTekst(lsDatum2, lsStdDatumTekst, PosMaand < Pos)
         ValSeperator(lsDatum2, bDate, lsStdDatumTekst, PositieEnder, PositieEnder2) ' valideer of het scheidingsteken tweemaal aanwezig is
 
         ' indien niet correct, vervang alle onjuiste sepereingstekens door de standaard
@@ -383,7 +383,7 @@ OnjuisteDatumInvoer:
             If T2 > T1 + 1 Then lsDatum = True
         End If
     End Sub
-    Public Sub VervangDatumTekst(ByRef STRINGIN As String, ByVal Seperator As String)
+    Public Sub VervangDatumTekst(ByRef STRINGIN As String, ByVal Seperator As String, ByVal lbMaandEerst As Boolean)
         ' Omzetting van Angloamerikaanse in standaardtekst datum
         Dim loc1 As Integer
         Dim Maand1 As String
@@ -391,7 +391,6 @@ OnjuisteDatumInvoer:
         Dim Dag1 As String
         Dim lsDatumTemp As String
         Dim Maand2 As String
-        Dim lsStd As String
         lsDatumTemp = Trim(STRINGIN)
         loc1 = InStr(1, lsDatumTemp, " ")
         ' Only text of exactly three space-separated words is rewritten, taken as day, month,
@@ -464,8 +463,7 @@ OnjuisteDatumInvoer:
 
                     ' The day comes first in the rewritten text, unless the machine puts the
                     ' month before the day.
-                    lsStd = DateValue("Feb 5 99").ToString
-                    If InStr(lsStd, "2") < InStr(lsStd, "5") Then
+                    If lbMaandEerst Then
                         lsDatumTemp = Maand1 & Seperator & Dag1 & Seperator & Jaar1
                     Else
                         lsDatumTemp = Dag1 & Seperator & Maand1 & Seperator & Jaar1
