@@ -1026,7 +1026,8 @@ Public Class PPC_Client
                         ToLog("[Ping] close session")
 #End Region
 #Region "[Restart]"
-                    ElseIf i.StartsWith("[Restart]") Then
+                    ElseIf i.StartsWith("[Restart]") AndAlso (Not lbAccept Or NickName <> "") Then
+                        ' Only from the server pc itself or from an inspector that has logged on.
                         ToLog("verwerk [Restart]")
                         SendMessage("[Restart] accepted  ")
                         PPCClients.Remove(IP)
@@ -1915,14 +1916,14 @@ errExit:
                                     If lsRegels(liRegel - 1).StartsWith("78|") Then
                                         lsOrigineleLocatie = GetField(lsRegels(liRegel - 1), 2)
                                         ToLog("FtpRecieve: originele locatie uit ASB or ECB file=" & lsOrigineleLocatie)
-                                        If Not Directory.Exists(lsOrigineleLocatie) Then
+                                        If LigtBinnenMap(lsDoelMap, lsOrigineleLocatie) AndAlso Not Directory.Exists(lsOrigineleLocatie) Then
                                             Try
                                                 Directory.CreateDirectory(lsOrigineleLocatie)
                                             Catch ex As Exception
                                                 ToLog("FtpRecieve: FOUT bij aanmaken originele locatie")
                                             End Try
                                         End If
-                                        If lsOrigineleLocatie <> "" AndAlso Directory.Exists(lsOrigineleLocatie) Then
+                                        If lsOrigineleLocatie <> "" AndAlso LigtBinnenMap(lsDoelMap, lsOrigineleLocatie) AndAlso Directory.Exists(lsOrigineleLocatie) Then
                                             lsDoelMap = lsOrigineleLocatie
                                             ToLog("FtpRecieve: Gebruik aangepaste locatie")
                                         Else
@@ -1983,7 +1984,7 @@ errExit:
                                         If lsRegels(liRegel - 1).StartsWith("10|") Then
                                             lsBestandsnaam = GetField(lsRegels(liRegel - 1), 3)
                                             Dim lbFout As Boolean = False
-                                            If lsBestandsnaam <> "" AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
+                                            If lsBestandsnaam <> "" AndAlso LigtBinnenMap(gsDirDataReceived & NickName, ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) AndAlso LigtBinnenMap(lsDoelMap, lsDoelMap & lsBestandsnaam) AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
                                                 Try
                                                     File.Copy(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam, lsDoelMap & lsBestandsnaam, True)
                                                 Catch ex As Exception
@@ -2032,7 +2033,7 @@ errExit:
                                             Dim lbFout As Boolean = False
                                             lsBestandsnaam = GetField(lsRegels(liRegel - 1), 5)
                                             If lsBestandsnaam <> "" Then
-                                                If File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
+                                                If LigtBinnenMap(gsDirDataReceived & NickName, ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) AndAlso LigtBinnenMap(lsDoelMap, lsDoelMap & lsBestandsnaam) AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
                                                     Try
                                                         File.Copy(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam, lsDoelMap & lsBestandsnaam, True)
                                                     Catch ex As Exception
@@ -2063,7 +2064,7 @@ errExit:
                                             Dim lbFout As Boolean = False
                                             lsBestandsnaam = GetField(lsRegels(liRegel - 1), 4)
                                             If lsBestandsnaam <> "" Then
-                                                If File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
+                                                If LigtBinnenMap(gsDirDataReceived & NickName, ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) AndAlso LigtBinnenMap(lsDoelMap, lsDoelMap & lsBestandsnaam) AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
                                                     Try
                                                         File.Copy(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam, lsDoelMap & lsBestandsnaam, True)
                                                     Catch ex As Exception
@@ -2093,7 +2094,7 @@ errExit:
                                         If lsRegels(liRegel - 1).StartsWith("18|") Then
                                             Dim lbFout As Boolean = False
                                             lsBestandsnaam = GetField(lsRegels(liRegel - 1), 3)
-                                            If lsBestandsnaam <> "" AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
+                                            If lsBestandsnaam <> "" AndAlso LigtBinnenMap(gsDirDataReceived & NickName, ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) AndAlso LigtBinnenMap(lsDoelMap, lsDoelMap & lsBestandsnaam) AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
                                                 Try
                                                     File.Copy(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam, lsDoelMap & lsBestandsnaam, True)
                                                 Catch ex As Exception
@@ -2131,7 +2132,7 @@ errExit:
                                         If lsRegels(liRegel - 1).StartsWith("19|") Then
                                             Dim lbFout As Boolean = False
                                             lsBestandsnaam = GetField(lsRegels(liRegel - 1), 3)
-                                            If lsBestandsnaam <> "" AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
+                                            If lsBestandsnaam <> "" AndAlso LigtBinnenMap(gsDirDataReceived & NickName, ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) AndAlso LigtBinnenMap(lsDoelMap, lsDoelMap & lsBestandsnaam) AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
                                                 Try
                                                     File.Copy(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam, lsDoelMap & lsBestandsnaam, True)
                                                 Catch ex As Exception
@@ -2162,7 +2163,7 @@ errExit:
                                         If lsRegels(liRegel - 1).StartsWith("54|") Then
                                             Dim lbFout As Boolean = False
                                             lsBestandsnaam = GetField(lsRegels(liRegel - 1), 3)
-                                            If lsBestandsnaam <> "" AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
+                                            If lsBestandsnaam <> "" AndAlso LigtBinnenMap(gsDirDataReceived & NickName, ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) AndAlso LigtBinnenMap(lsDoelMap, lsDoelMap & lsBestandsnaam) AndAlso File.Exists(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam) Then
                                                 Try
                                                     File.Copy(ProperPath(gsDirDataReceived & NickName) & lsBestandsnaam, lsDoelMap & lsBestandsnaam, True)
                                                 Catch ex As Exception
@@ -2387,7 +2388,7 @@ errExit:
         Dim lsFilelocation As String = lsFilelocationIn
         Dim lsBasis As String
         lsBasis = lsFileNaam
-        If lsBasis <> "" Then
+        If lsBasis <> "" AndAlso LigtBinnenMap(gsDirDataReceived & NickName, ProperPath(gsDirDataReceived & NickName) & lsBasis) AndAlso LigtBinnenMap(lsFilelocationIn, lsFilelocationIn & lsBasis) Then
             If lsBasis.LastIndexOf(".") > 0 Then
                 lsBasis = lsBasis.Substring(0, lsBasis.LastIndexOf("."))
             End If

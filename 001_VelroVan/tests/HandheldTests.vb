@@ -25,6 +25,34 @@ Public Class HandheldTests
         Assert.Equal(0, loPiet.Code)
         Assert.Contains("< [ACCEPTED]" & gsPoorten(0).Number & "|", loPiet.Uitvoer)
         Assert.Contains("< [NODATA]", loPiet.Uitvoer)
+
+        ' A restart is not taken from a client that never logged on.
+        Using loVreemd As New TcpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.2"), 0))
+            loVreemd.Connect("127.0.0.1", gsPPCPort)
+            loVreemd.GetStream().Write(Text.Encoding.ASCII.GetBytes("[Restart]"), 0, 9)
+            WachtTot(Function() False, 2)
+            Assert.Equal(0, loVreemd.Available)
+        End Using
+        Assert.Contains("[Pinged]", Handheld(gsPPCPort, "JAN", "POCKETLRS", "ping").Uitvoer)
+    End Sub
+
+    <Fact>
+    Public Sub AnAsbestosProjectKeepsItsAttachmentsAndLocationInsideTheResultsFolder()
+        Dim lsMap As String = Path.Combine(Root, "jan")
+        Directory.CreateDirectory(lsMap)
+        Dim lsAsb As String = Path.Combine(lsMap, "P7.ASB"), lsFoto As String = Path.Combine(lsMap, "foto1.jpg")
+        ' A file beside the inspector's receive folder, and a location outside the results folder.
+        Dim lsBuiten As String = Path.Combine(gsDirDataReceived, "buiten.txt"), lsElders As String = Path.Combine(Root, "elders")
+        File.WriteAllText(lsBuiten, "server")
+        File.WriteAllText(lsFoto, "jpg")
+        File.WriteAllText(lsAsb, "78|" & lsElders & "|" & vbCrLf & "10|0|foto1.jpg|" & vbCrLf & "10|0|..\buiten.txt|" & vbCrLf)
+        Assert.Equal(0, Handheld(gsPPCPort, "JAN", "ASBESTCE", "push", lsAsb, lsFoto).Code)
+        Dim lsProject As String = Path.Combine(gsDirResultsAsbest, "P7")
+        Assert.True(File.Exists(Path.Combine(lsProject, "P7.ASB")))
+        Assert.True(File.Exists(Path.Combine(lsProject, "foto1.jpg")))
+        Assert.True(File.Exists(lsBuiten))
+        Assert.False(File.Exists(Path.Combine(gsDirResultsAsbest, "buiten.txt")))
+        Assert.False(Directory.Exists(lsElders))
     End Sub
 
     <Fact>
