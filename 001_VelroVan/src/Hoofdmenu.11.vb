@@ -145,6 +145,8 @@ Partial Public Class Hoofdmenu
                         'Wachten op verbinding met database
                         frmHoofdmenu.StatusText(TEKST(50) & " " & gsExportDBLRSManagerSQLServer, False, True)
                     End If
+                    ' After half a minute the read below reports the database as unreachable.
+                    If DateTime.Now.Subtract(ldat).TotalSeconds > 30 Then Exit Do
 
                     Try
                         'Database openen
@@ -221,6 +223,8 @@ Partial Public Class Hoofdmenu
                         'Wachten op verbinding met database
                         frmHoofdmenu.StatusText(TEKST(50) & " " & gsDirExportDBLRSManager, False, True)
                     End If
+                    ' After half a minute the read below reports the database as unreachable.
+                    If DateTime.Now.Subtract(ldat).TotalSeconds > 30 Then Exit Do
 
                     Try
                         'Database openen

@@ -84,6 +84,15 @@ Public Class DatabaseTests
         Dim lsRegels() As String = File.ReadAllLines(Path.Combine(lsMap, "L-100 Delft.TMP"))
         Assert.Equal("M1|", lsRegels.Single(Function(r) r.StartsWith("M1|2026-11-01")).Substring(0, 3))
         Assert.DoesNotContain(lsRegels, Function(r) r.Contains("2025-11-01") Or r.Contains("|99|"))
+
+        ' An SQL Server export database that can't be reached is given up on, without historic values.
+        gsExportDBLRSManagerType = "1" : gsExportDBLRSManagerSQLServer = "127.0.0.1,1"
+        Try
+            Assert.True(frmHoofdmenu.MaakHistorischeWaarden("1", "L-100 Delft", ProperPath(lsMap), "L-100 Delft", "R-17"))
+        Finally
+            gsExportDBLRSManagerType = "0"
+        End Try
+        Assert.False(File.Exists(Path.Combine(lsMap, "L-100 Delft.ISH")))
     End Sub
 
     <Fact>
