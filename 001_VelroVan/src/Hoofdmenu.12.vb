@@ -594,10 +594,12 @@ ErrorMessage:
         s.RedirectStandardOutput = True
         s.WindowStyle = ProcessWindowStyle.Normal
         ' RedirectStandardOutput requires UseShellExecute to be False. The method returns right
-        ' after the start and does not wait for the converter.
+        ' after the start and does not wait for the converter; its output is read and dropped, so a
+        ' full pipe never stops it.
         s.UseShellExecute = False
 
         P = Process.Start(s)
+        P.BeginOutputReadLine()
     End Sub
 
 End Class

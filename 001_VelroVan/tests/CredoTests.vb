@@ -30,6 +30,16 @@ Public Class CredoTests
     End Sub
 
     <Fact>
+    Public Sub CreAanmakenRunsToTheEndOfALongList()
+        ' The converter writes a line per object, far more than a pipe holds.
+        File.WriteAllText(gsDirConfig & "Credo2CRE.ini", "[Objecten]" & vbCrLf & String.Join(vbCrLf, Enumerable.Range(1, 3000).Select(Function(i) i & "=POMP-" & i & "|Pomp " & i & "|Centrifugaalpomp|5001|")))
+        Klik(frmHoofdmenu.btnCredoCREAanmaken)
+        Dim lsLaatste As String = Path.Combine(Root, "Credo", "POMP-3000.CRE")
+        WachtTot(Function() File.Exists(lsLaatste), 30)
+        Assert.True(File.Exists(lsLaatste))
+    End Sub
+
+    <Fact>
     Public Sub TheDrawingsWindowListsAddsEditsMarksAndRemovesDrawings()
         Dim lsPlan As String = Path.Combine(Root, "Credo", "plan1.jpg")
         Dim lsNieuw As String = Path.Combine(Root, "Credo", "plan2.jpg")
