@@ -509,7 +509,7 @@ Exitsend:
                     ' texts, so an entry with empty text never survives.
                     lHistoryTemp(liNrSelectedItem).Tekst = "" 'deleteitem
 
-                    Dim liColor As Integer
+                    Dim liColor As Integer = 0
                     Dim liKleur As Integer
                     ' Only colours 1 to 3 are checked, so entries from the received list never
                     ' reach colour 2 and never write DeleteProject.del.

@@ -39,6 +39,7 @@ Public Class HoofdmenuTests
         File.WriteAllText(Path.Combine(lsMap, "History.dat"), String.Join(vbCrLf, {
             "ASEND|3|" & Now.ToString("dd-MM-yyyy HH:mm:ss") & " (BST): P1 (A.BST)|1",
             "ASEND|2|" & Now.AddMinutes(-1).ToString("dd-MM-yyyy HH:mm:ss") & " (Pocket LRS): R9 (R9.isp)|2",
+            "ASEND|2|" & Now.AddMinutes(-1).ToString("dd-MM-yyyy HH:mm:ss") & " (Pocket LRS): R8 (R8.isp)|6",
             "ASEND|1|" & Now.AddMinutes(-2).ToString("dd-MM-yyyy HH:mm:ss") & " (BST): P3 (C.BST)|3",
             "ASEND|0|" & lsOud & " (BST): P4 (D.BST)|3"}))
         File.WriteAllText(Path.Combine(lsMap, "POCKETLRS", "R9.ISP"), "")
@@ -50,8 +51,10 @@ Public Class HoofdmenuTests
         frmHoofdmenu.mnVerzendenStatus3.PerformClick()
         Assert.EndsWith("(A.BST)|3", Split(File.ReadAllText(Path.Combine(lsMap, "History.dat")), vbCrLf)(0))
 
-        ' A sent Pocket LRS round is also taken back from the handheld at its next session.
+        ' A sent Pocket LRS round is also taken back from the handheld at its next session; one that
+        ' the planning already took back is not.
         loLijst.Items(1).Selected = True
+        loLijst.Items(2).Selected = True
         frmHoofdmenu.mnHistoryVerzendenVerwijder.PerformClick()
         Assert.Equal({"P1", "P3", "P4"}, loLijst.Items.Cast(Of ListViewItem).Select(Function(i) Mid(i.Text, 28, 2)))
         Assert.Equal(gcKleurenHistory(3), loLijst.Items(0).ForeColor)
