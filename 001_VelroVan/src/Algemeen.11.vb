@@ -11,7 +11,8 @@ Partial Module Algemeen
 
     ''' <summary>
     ''' Rewrites an old hotspot file (first line "1.0" or "1.1") in place in the 2.0 layout, keeping
-    ''' the old file as name_Back. Lines are split on CRLF only.
+    ''' the old file as name_Back. Lines are split on CRLF only; a file of fewer than three lines is
+    ''' left as it is.
     ''' </summary>
     Sub ValideerEnConverteerHotspot(ByVal lsHOTFileNaam As String)
         Dim lsHotFileOUD As StreamReader = New StreamReader(lsHOTFileNaam)
@@ -19,9 +20,11 @@ Partial Module Algemeen
         lsEntireHot = lsHotFileOUD.ReadToEnd
         Dim laHotSplit As String() = Split(lsEntireHot, vbCrLf)
         lsHotFileOUD.Close()
-        If laHotSplit.Length > 0 Then
-            ' Only a first line of exactly "2.0" counts as converted; any other first line,
-            ' including that of an empty file, goes through the conversion.
+        ' Every layout reads the first three lines, so a shorter file, an empty one say, holds no
+        ' header to convert.
+        If laHotSplit.Length > 2 Then
+            ' Only a first line of exactly "2.0" counts as converted; any other first line goes
+            ' through the conversion.
             If laHotSplit(0) = "2.0" Then
                 'Nothing to do. Good hot file.
             Else

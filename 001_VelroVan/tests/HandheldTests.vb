@@ -60,12 +60,16 @@ Public Class HandheldTests
         Dim lsRonde As String = Path.Combine(gsDirDataPocketLRS, "RONDE17.ISP")
         File.WriteAllText(lsRonde, "1|R-17|Ronde 17|" & vbCrLf)
         Assert.Equal("0", DeEncryptFile(lsRonde, "ENCRYPT"))
+        ' A background with a hotspot file too short to hold a header goes as it is.
+        File.WriteAllText(Path.Combine(gsDirDataPocketLRS, "plan.svg"), "<svg/>")
+        File.WriteAllText(Path.Combine(gsDirDataPocketLRS, "RONDE17.hot"), "SVG" & vbCrLf & "plan.svg")
         frmHoofdmenu.LoadInspecties()
         frmHoofdmenu.ListViewInspecteurs.SelectedNode = frmHoofdmenu.ListViewInspecteurs.Nodes(0)
         frmHoofdmenu.ListBoxInspectieronden.SelectedIndex = 0
         Klik(frmHoofdmenu.btnSend)
         Dim lsVerzend As String = Path.Combine(Root, "Versturen", "JAN", "POCKETLRS", "RONDE17.ISP")
         Assert.True(File.Exists(lsVerzend))
+        Assert.Equal("SVG" & vbCrLf & "plan.svg", File.ReadAllText(Path.ChangeExtension(lsVerzend, "hot")))
         Assert.Equal(gcKleurenHistory(1), Geschiedenis(1, 0).Items(0).ForeColor)
 
         Dim loFetch = Handheld(gsPPCPort, "JAN", "POCKETLRS", "fetch", Path.Combine(Root, "jan"))
