@@ -513,9 +513,8 @@ Partial Public Class Configuratie
         txtEmailAlgSMTPPort.Text = gsEmailSMTPPort
         txtEmailAlgAfzEmail.Text = gsEmailVan
         txtEmailAlgAfzNaam.Text = gsEmailVanNaam
-        ' This runs after the sender box has been filled, so it changes only the global and not
-        ' the text shown.
-        gsEmailVan = gsEmailVanAntwoordAdres
+        ' The reply-to address follows the sender, as saving stores it; the sender stays as loaded.
+        gsEmailVanAntwoordAdres = gsEmailVan
 
         ' Called directly so the dependent controls match the loaded state. Setting Checked to a
         ' value it already has raises no CheckedChanged.

@@ -94,6 +94,7 @@ Public Class ConfiguratieTests
 
     <Fact>
     Public Sub TheDatabaseChoiceSwapsItsRowsAndTheLoginFields()
+        gsEmailVan = "server@ralvoria.nl" : gsEmailVanAntwoordAdres = "antwoord@ralvoria.nl"
         Instellingen(Sub(f)
                          f.TabControl1.SelectedTab = f.tabEmail
                          f.optTypeDatabaseSQL.Checked = True
@@ -104,6 +105,8 @@ Public Class ConfiguratieTests
                          f.chkEmailActief.Checked = False
                          Assert.False(f.txtEmailWijzig.Enabled)
                      End Sub)
+        ' Closed without saving: mail still goes out from the sender.
+        Assert.Equal("server@ralvoria.nl", gsEmailVan)
     End Sub
 
     <Fact>
