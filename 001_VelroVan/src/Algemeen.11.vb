@@ -350,7 +350,7 @@ Partial Module Algemeen
         If LogPermission.ToUpper <> "OK" Then Exit Sub
         If gsCompanyRALVORIABedrijfID.ToUpper = "TEST_PLATFORM" Then Exit Sub
         Dim lsConnectLogging As String = ""
-        Dim myConnection As MySql.Data.MySqlClient.MySqlConnection
+        Dim myConnection As MySql.Data.MySqlClient.MySqlConnection = Nothing
         Try
             lsConnectLogging = "server=logserver.example;Port=3306;database=log_db;userid=<db-user>;password=<db-password>;SslMode=none"
             Dim lsResult As String = ""
@@ -450,6 +450,8 @@ Partial Module Algemeen
             ' Any failure here, whether connecting, building the query or inserting, stops all
             ' further database logging for this process. Nothing shown here sets the flag back.
             gbDONotLogDirect = True
+        Finally
+            If myConnection IsNot Nothing Then myConnection.Close()
         End Try
     End Sub
 

@@ -15,6 +15,12 @@ Public Class LogTests
 
         LogToDBdirect("RALVORIA Server", "80", "90", "Tweede", msTekst & "-2", "NOTOK")
         Assert.Equal("", Rij("-2"))
+
+        ' Each write gives its connection back, so the server holds no more than the one pooled.
+        For liX As Integer = 1 To 3
+            LogToDBdirect("RALVORIA Server", "80", "90", "Titel", msTekst & "-" & liX, gsLogPermission)
+        Next
+        Assert.Equal("1", Mysql("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER='<db-user>'"))
     End Sub
 
     <Fact>
@@ -34,8 +40,12 @@ Public Class LogTests
 
     ''' <summary>Product, version, company and type of the row with this test's text.</summary>
     Private Function Rij(Optional ByVal lsExtra As String = "") As String
-        Dim loMysql As Process = Process.Start(New ProcessStartInfo("mysql", "-N -e ""SELECT LOG_Product, LOG_Version, LOG_Company, LOG_Type FROM log_db.Log WHERE LOG_Remarks='" & msTekst & lsExtra & "'""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Rij = loMysql.StandardOutput.ReadToEnd().Trim
+        Return Mysql("SELECT LOG_Product, LOG_Version, LOG_Company, LOG_Type FROM log_db.Log WHERE LOG_Remarks='" & msTekst & lsExtra & "'")
+    End Function
+
+    Private Function Mysql(ByVal lsSql As String) As String
+        Dim loMysql As Process = Process.Start(New ProcessStartInfo("mysql", "-N -e """ & lsSql & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Mysql = loMysql.StandardOutput.ReadToEnd().Trim
         loMysql.WaitForExit()
     End Function
 End Class
