@@ -273,7 +273,7 @@ ErrorOpenFile:
                 File.Delete(lsFile)
 
                 Dim fstreamNEW As New FileStream(lsFile, FileMode.Create, FileAccess.Write)
-                Dim swNEW As New StreamWriter(fstreamNEW)
+                Dim swNEW As New StreamWriter(fstreamNEW, Encoding.Default)
                 For li = 1 To liCount
                     swNEW.WriteLine(lsArray(li))
                 Next
