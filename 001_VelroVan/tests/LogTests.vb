@@ -16,18 +16,22 @@ Public Class LogTests
         LogToDBdirect("RALVORIA Server", "80", "90", "Tweede", msTekst & "-2", "NOTOK")
         Assert.Equal("", Rij("-2"))
 
-        ' Each write gives its connection back, so the server holds no more than the one pooled.
+        ' Each write gives its connection back, so the server holds at most the one pooled more.
+        Dim Verbindingen = Function() CInt(MysqlUitkomst("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER='<db-user>'"))
+        Dim liVoor As Integer = Verbindingen()
         For liX As Integer = 1 To 3
             LogToDBdirect("RALVORIA Server", "80", "90", "Titel", msTekst & "-" & liX, gsLogPermission)
         Next
-        Assert.Equal("1", Mysql("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER='<db-user>'"))
+        Assert.InRange(Verbindingen() - liVoor, 0, 1)
     End Sub
 
     <Fact>
     Public Sub AnUnreachableServerTurnsLoggingOffForTheRun()
         Dim lsHosts As String = File.ReadAllText("/etc/hosts")
         Try
-            ' Nothing listens for the log server on this loopback address.
+            ' Nothing listens for the log server on this loopback address, and no connection that an
+            ' earlier write gave back to the pool still reaches the server.
+            MySql.Data.MySqlClient.MySqlConnection.ClearAllPools()
             File.WriteAllText("/etc/hosts", lsHosts.Replace("127.0.0.1 logserver.example", "127.0.0.9 logserver.example"))
             LogToDBdirect("RALVORIA Server", "80", "90", "Titel", msTekst, "OK")
         Finally
@@ -40,12 +44,12 @@ Public Class LogTests
 
     ''' <summary>Product, version, company and type of the row with this test's text.</summary>
     Private Function Rij(Optional ByVal lsExtra As String = "") As String
-        Return Mysql("SELECT LOG_Product, LOG_Version, LOG_Company, LOG_Type FROM log_db.Log WHERE LOG_Remarks='" & msTekst & lsExtra & "'")
+        Return MysqlUitkomst("SELECT LOG_Product, LOG_Version, LOG_Company, LOG_Type FROM log_db.Log WHERE LOG_Remarks='" & msTekst & lsExtra & "'")
     End Function
 
-    Private Function Mysql(ByVal lsSql As String) As String
+    Private Function MysqlUitkomst(ByVal lsSql As String) As String
         Dim loMysql As Process = Process.Start(New ProcessStartInfo("mysql", "-N -e """ & lsSql & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Mysql = loMysql.StandardOutput.ReadToEnd().Trim
+        MysqlUitkomst = loMysql.StandardOutput.ReadToEnd().Trim
         loMysql.WaitForExit()
     End Function
 End Class
