@@ -26,14 +26,15 @@ Public Class HandheldTests
         Assert.Contains("< [ACCEPTED]" & gsPoorten(0).Number & "|", loPiet.Uitvoer)
         Assert.Contains("< [NODATA]", loPiet.Uitvoer)
 
-        ' A restart is not taken from a client that never logged on.
+        ' A restart is not taken from a client that never logged on: the server answers its ping.
         Using loVreemd As New TcpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.2"), 0))
             loVreemd.Connect("127.0.0.1", gsPPCPort)
-            loVreemd.GetStream().Write(Text.Encoding.ASCII.GetBytes("[Restart]"), 0, 9)
-            WachtTot(Function() False, 2)
-            Assert.Equal(0, loVreemd.Available)
+            loVreemd.GetStream().Write(Text.Encoding.ASCII.GetBytes("[Restart][Ping]"), 0, 15)
+            WachtTot(Function() loVreemd.Available > 0, 10)
+            Dim laAntwoord(loVreemd.Available - 1) As Byte
+            loVreemd.GetStream().Read(laAntwoord, 0, laAntwoord.Length)
+            Assert.StartsWith("[Pinged]", Text.Encoding.ASCII.GetString(laAntwoord))
         End Using
-        Assert.Contains("[Pinged]", Handheld(gsPPCPort, "JAN", "POCKETLRS", "ping").Uitvoer)
     End Sub
 
     <Fact>
