@@ -95,11 +95,10 @@ Public Class HoofdmenuTests
         ' Only a change of the internet connection is reported.
         Dim liRegels As Integer = frmHoofdmenu.ListBoxProgress.Items.Count
         gsMeldingInternetAfwezig = "-1"
-        frmHoofdmenu.tmrInternetVerbinding.Interval = 1
+        ' Ticked one after the other: a tick lets events run, so a fast timer would start the next
+        ' check inside the first.
         For liTick As Integer = 1 To 2
-            frmHoofdmenu.tmrInternetVerbinding.Enabled = True
-            WachtTot(Function() frmHoofdmenu.ListBoxProgress.Items.Count <> liRegels, 15)
-            frmHoofdmenu.tmrInternetVerbinding.Enabled = False
+            Klik_Timer(frmHoofdmenu.tmrInternetVerbinding)
         Next
         Assert.Equal(liRegels + 1, frmHoofdmenu.ListBoxProgress.Items.Count)
 
