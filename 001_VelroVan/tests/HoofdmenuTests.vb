@@ -96,10 +96,16 @@ Public Class HoofdmenuTests
         Dim liRegels As Integer = frmHoofdmenu.ListBoxProgress.Items.Count
         gsMeldingInternetAfwezig = "-1"
         ' Ticked one after the other: a tick lets events run, so a fast timer would start the next
-        ' check inside the first.
-        For liTick As Integer = 1 To 2
-            Klik_Timer(frmHoofdmenu.tmrInternetVerbinding)
-        Next
+        ' check inside the first. A proxy that refuses keeps the answer the same for both checks.
+        Dim loProxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Try
+            For liTick As Integer = 1 To 2
+                Klik_Timer(frmHoofdmenu.tmrInternetVerbinding)
+            Next
+        Finally
+            Net.WebRequest.DefaultWebProxy = loProxy
+        End Try
         Assert.Equal(liRegels + 1, frmHoofdmenu.ListBoxProgress.Items.Count)
 
         ' A Pocket LRS result turns "processed" once its .LDR has left ResultsPocketLRS.
