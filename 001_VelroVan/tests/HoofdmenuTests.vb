@@ -92,8 +92,10 @@ Public Class HoofdmenuTests
 
     <Fact>
     Public Sub TheTimersReportTheConnectionProcessedResultsAndApexMail()
-        ' Only a change of the internet connection is reported.
-        Dim liRegels As Integer = frmHoofdmenu.ListBoxProgress.Items.Count
+        ' Only a change of the internet connection is reported. Lines that other threads hand in
+        ' while a check lets events run are not counted.
+        Dim Meldingen = Function() frmHoofdmenu.ListBoxProgress.Items.Cast(Of Object).Count(Function(o) o.ToString.Contains(TEKST(275)) Or o.ToString.Contains(TEKST(276)))
+        Dim liRegels As Integer = Meldingen()
         gsMeldingInternetAfwezig = "-1"
         ' Ticked one after the other: a tick lets events run, so a fast timer would start the next
         ' check inside the first. A proxy that refuses keeps the answer the same for both checks.
@@ -106,7 +108,7 @@ Public Class HoofdmenuTests
         Finally
             Net.WebRequest.DefaultWebProxy = loProxy
         End Try
-        Assert.Equal(liRegels + 1, frmHoofdmenu.ListBoxProgress.Items.Count)
+        Assert.Equal(liRegels + 1, Meldingen())
 
         ' A Pocket LRS result turns "processed" once its .LDR has left ResultsPocketLRS.
         Dim loOntvangen As ListView = Geschiedenis(1, 1)
