@@ -77,12 +77,13 @@ Public Class ConfiguratieTests
         Try
             Instellingen(Sub(f)
                              ' Mono can let a close right after the dialog appears pass unseen, so it is
-                             ' repeated until the question comes.
+                             ' repeated until the question comes; a close it only put off can ask again
+                             ' later, so every question is answered.
                              Melding = ""
                              BijDialogen(Sub() WachtTot(Function()
                                                             f.Close()
                                                             Return Melding <> ""
-                                                        End Function, 10), Function(d) Beantwoord(d, DialogResult.No))
+                                                        End Function, 10), Function(d) Beantwoord(d, DialogResult.No) And False)
                              lbOpen = f.Visible
                          End Sub)
         Finally
