@@ -96,6 +96,9 @@ Friend Module Omgeving
         Dim loActies As New List(Of Func(Of Form, Boolean)) From {
             Function(f)
                 If Not TypeOf f Is T Then Return False
+                ' Mono shows a dialog while its Load still runs, and a Load that lets events run would
+                ' get the action in its middle; it waits until the dialog has loaded.
+                If Not CBool(GetType(Form).GetField("is_loaded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)) Then Return False
                 Try
                     loActie(DirectCast(f, T))
                 Finally
