@@ -76,14 +76,8 @@ Public Class ConfiguratieTests
         gbConfigFromStart = True
         Try
             Instellingen(Sub(f)
-                             ' Mono can let a close right after the dialog appears pass unseen, so it is
-                             ' repeated until the question comes; a close it only put off can ask again
-                             ' later, so every question is answered.
                              Melding = ""
-                             BijDialogen(Sub() WachtTot(Function()
-                                                            f.Close()
-                                                            Return Melding <> ""
-                                                        End Function, 10), Function(d) Beantwoord(d, DialogResult.No) And False)
+                             BijDialogen(Sub() f.Close(), Function(d) Beantwoord(d, DialogResult.No))
                              lbOpen = f.Visible
                          End Sub)
         Finally
